@@ -67,8 +67,8 @@ Friend Class Cホスト項目設定管理
     Friend オプション_異動先住所 As Boolean = False
     Friend オプション_カナ氏名変換 As Boolean = False
     ' 続柄コードマスタ
-    Private mint続柄コード１世代自桁数 As Integer = System.RelationSystemCode
-    Private mint続柄コード１世代ホスト桁数 As Integer = System.RelationHostCode
+    Private mint続柄コード１世代自桁数 As Integer = AppGlobal.System.RelationSystemCode
+    Private mint続柄コード１世代ホスト桁数 As Integer = AppGlobal.System.RelationHostCode
     Private mbln異動事由県内県外判定 As Boolean = False
     Private mbln選挙人属性取込 As Boolean = False
     ' 項目設定配列(Index：固定長データの項目先頭位置)
@@ -672,7 +672,7 @@ Friend Class Cホスト項目設定管理
             Case "021"
                 If str取込データ <> "" Then
                     ' Example: with width 3, "7" becomes "007".
-                    str置換えデータ = str取込データ.PadLeft(System.PlacePollsCode, "0"c)
+                    str置換えデータ = str取込データ.PadLeft(AppGlobal.System.PlacePollsCode, "0"c)
                 End If
             Case "042"
                 If オプション_カナ氏名変換 Then
@@ -1820,7 +1820,7 @@ Friend Class Cホスト項目設定管理
             ' 該当自治体データあり　完全一致する自治体コードを捜し値を取得する
             If row市区町村マスタ.Length > 0 Then
                 ' 県内県外判定
-                If Left(str異動先自治体コード, 2) = Left(System.LocalCode, 2) Then
+                If Left(str異動先自治体コード, 2) = Left(AppGlobal.System.LocalCode, 2) Then
                     str市区町村名 = CStr(row市区町村マスタ(0).Item(1))
                 Else
                     str市区町村名 = CStr(row市区町村マスタ(0).Item(2)) & _
@@ -2289,7 +2289,7 @@ Friend Class Cホスト項目設定管理
         Dim row処理中() As DataRow                  ' 処理中行
         Dim strFindRow As String          ' 検索文字列(Where)
 
-        With System
+        With AppGlobal.System
             ' 所属自治体名を予め設定しておく
             If .PrefectureName <> "" AndAlso _
                 .LocalName <> "" Then
@@ -2308,9 +2308,9 @@ Friend Class Cホスト項目設定管理
 
                 ' 所属自治体名を予め設定しておく　※緊急対応
                 If mstr自治体名 = "" AndAlso _
-                    System.LocalCode <> "" Then
+                    AppGlobal.System.LocalCode <> "" Then
 
-                    strFindRow = "(自治体コード = '" & System.LocalCode.Replace("'", "''") & "')"
+                    strFindRow = "(自治体コード = '" & AppGlobal.System.LocalCode.Replace("'", "''") & "')"
                     row処理中 = mst自治体コード.Select(strFindRow)
 
                     ' 該当自治体データあり　完全一致する自治体コードを捜し値を取得する

@@ -573,6 +573,8 @@ Public Enum MessageIconKind As Byte
     SYS_ERROR
     SYS_QUESTION
 
+    ExclamationMark = SYS_WARNING '感嘆符（警告アイコン）
+
     CUSTOM = 255
 
 End Enum
@@ -640,15 +642,17 @@ Public Enum SoundKind
 End Enum
 
 ''' <summary>
-''' 1, 6 and 7 have no member; 海区 3, 財産区 4 and 土地改良区 5 follow 農業委員会 2.
+''' 7 has no member; 海区 3, 財産区 4 and 土地改良区 5 follow 農業委員会 2.
 ''' </summary>
 Public Enum SystemDataKind As Integer
 
     一般 = 0
+    市役所 = 1
     農業委員会 = 2
     海区
     財産区
     土地改良区
+    信教Access = 6
     署名簿 = 8
 
 End Enum

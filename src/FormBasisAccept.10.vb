@@ -30,7 +30,7 @@ Partial Public Class FormBasisAccept
             getVoterChangeInfo = DB.GetDataTable(strSQL)
 
             '第11条置換使用時、置換文字列を置換する
-            If System.ReplacePenalty Then
+            If AppGlobal.System.ReplacePenalty Then
                 Dim i As Integer
                 Dim strName As String
                 For i = 0 To getVoterChangeInfo.Rows.Count - 1
@@ -39,11 +39,11 @@ Partial Public Class FormBasisAccept
                     ' then full-width digits, then kanji numerals. Replace changes every
                     ' occurrence of that one form.
                     If strName.IndexOf("11条") >= 0 Then
-                        getVoterChangeInfo.Rows(i)("名称") = strName.Replace("11条", System.ReplacePenaltyText)
+                        getVoterChangeInfo.Rows(i)("名称") = strName.Replace("11条", AppGlobal.System.ReplacePenaltyText)
                     ElseIf strName.IndexOf("１１条") >= 0 Then
-                        getVoterChangeInfo.Rows(i)("名称") = strName.Replace("１１条", System.ReplacePenaltyText)
+                        getVoterChangeInfo.Rows(i)("名称") = strName.Replace("１１条", AppGlobal.System.ReplacePenaltyText)
                     ElseIf strName.IndexOf("十一条") >= 0 Then
-                        getVoterChangeInfo.Rows(i)("名称") = strName.Replace("十一条", System.ReplacePenaltyText)
+                        getVoterChangeInfo.Rows(i)("名称") = strName.Replace("十一条", AppGlobal.System.ReplacePenaltyText)
                     End If
                 Next
             End If
@@ -225,12 +225,12 @@ Partial Public Class FormBasisAccept
         Next
 
         '返戻済みカラムの置換
-        If System.ReplaceRetuen Then
+        If AppGlobal.System.ReplaceRetuen Then
             Dim strResultT As String
             For j As Integer = 0 To datVoteInfo.Rows.Count - 1
                 strResultT = GetString(datVoteInfo.Rows(j)("投票状態T"))
                 If strResultT.IndexOf(ENABLED_TEXT_返票済) >= 0 Then
-                    datVoteInfo.Rows(j)("投票状態T") = strResultT.Replace(ENABLED_TEXT_返票済, System.ReplaceRetuenText)
+                    datVoteInfo.Rows(j)("投票状態T") = strResultT.Replace(ENABLED_TEXT_返票済, AppGlobal.System.ReplaceRetuenText)
                 End If
             Next
         End If
@@ -272,16 +272,16 @@ Partial Public Class FormBasisAccept
     ''' </summary>
     Private Sub initializeControlsFromSystemSetting()
         ' With no system settings, the controls keep their designer state.
-        If Not System Is Nothing Then
+        If Not AppGlobal.System Is Nothing Then
             'フォント設定
-            BtnFamily.Visible = System.AcceptFamlyCodeUse
+            BtnFamily.Visible = AppGlobal.System.AcceptFamlyCodeUse
             SetFontForPersonal(LblNameKanji, LblAddress1, LblAddress2)
             'F7結果名フォント設定
             SetFontForPersonal(LstChangeState)
             'ファンクションボタン設定
             TextF03 = "法人名\nクリア"
             TextCtrlF03 = "法人名\nクリア"
-            Select Case System.AcceptKanaText
+            Select Case AppGlobal.System.AcceptKanaText
                 Case AcceptKanaTextKind.HIRAGANA
                     ' Replacing in both directions yields the configured form whatever the
                     ' designer text was, and running again changes nothing.
@@ -298,7 +298,7 @@ Partial Public Class FormBasisAccept
                     TxtNameKana.ImeMode = ImeMode.KatakanaHalf
             End Select
             'ボタン有効無効設定
-            BtnElectionListWide.Enabled = System.AcceptWideButtonEnabled
+            BtnElectionListWide.Enabled = AppGlobal.System.AcceptWideButtonEnabled
         End If
     End Sub
 
@@ -314,7 +314,7 @@ Partial Public Class FormBasisAccept
             Dim strTable As String
             Dim strSQL As String
             ' Early-voting and election-day screens read captions from separate tables.
-            If System.SystemBefore Then
+            If AppGlobal.System.SystemBefore Then
                 strTable = "F表記期日前マスタ"
             Else
                 strTable = "F表記当日マスタ"

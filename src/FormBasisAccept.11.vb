@@ -15,7 +15,7 @@ Partial Public Class FormBasisAccept
 
         ' Without system settings, every caption is skipped and the fixed fallback fields are
         ' used. No memo click handler is attached in that case.
-        If System Is Nothing Then
+        If AppGlobal.System Is Nothing Then
             mTxtBarcode = TxtPollsCode
             mTxtListNumberEnd = TxtExeDayID
             Return
@@ -36,10 +36,10 @@ Partial Public Class FormBasisAccept
         Dim bolVisible As Boolean
 
         intLeft = TxtPollsCode.Left
-        bolVisible = Not System.AcceptTextVote Is Nothing
+        bolVisible = Not AppGlobal.System.AcceptTextVote Is Nothing
         initializeNumberPanelPubPartsSet(bolVisible, intLeft, TxtPollsCode, LblIcoPollsCode, LblPollsCode)
         If bolVisible Then
-            LblPollsCode.Text = System.AcceptTextVote
+            LblPollsCode.Text = AppGlobal.System.AcceptTextVote
             initializeNumberPanelSetNumberFont(LblPollsCode, dblConvert)
             ' Visible fields are packed left to right from TxtPollsCode's original position with a
             ' 6-pixel gap. A hidden field takes no space.
@@ -55,10 +55,10 @@ Partial Public Class FormBasisAccept
             mTxtListNumberEnd = TxtPollsCode
         End If
 
-        bolVisible = Not System.AcceptTextBook Is Nothing
+        bolVisible = Not AppGlobal.System.AcceptTextBook Is Nothing
         initializeNumberPanelPubPartsSet(bolVisible, intLeft, TxtBookNum, LblIcoBookNum, LblBookNum)
         If bolVisible Then
-            LblBookNum.Text = System.AcceptTextBook
+            LblBookNum.Text = AppGlobal.System.AcceptTextBook
             initializeNumberPanelSetNumberFont(LblBookNum, dblConvert)
             intLeft += TxtBookNum.Width + dblMargin
             If mTxtBarcode Is Nothing Then
@@ -69,10 +69,10 @@ Partial Public Class FormBasisAccept
             mTxtListNumberEnd = TxtBookNum
         End If
 
-        bolVisible = Not System.AcceptTextPage Is Nothing
+        bolVisible = Not AppGlobal.System.AcceptTextPage Is Nothing
         initializeNumberPanelPubPartsSet(bolVisible, intLeft, TxtPageNum, LblIcoPageNum, LblPageNum)
         If bolVisible Then
-            LblPageNum.Text = System.AcceptTextPage
+            LblPageNum.Text = AppGlobal.System.AcceptTextPage
             initializeNumberPanelSetNumberFont(LblPageNum, dblConvert)
             intLeft += TxtPageNum.Width + dblMargin
             If mTxtBarcode Is Nothing Then
@@ -83,10 +83,10 @@ Partial Public Class FormBasisAccept
             mTxtListNumberEnd = TxtPageNum
         End If
 
-        bolVisible = Not System.AcceptTextLine Is Nothing
+        bolVisible = Not AppGlobal.System.AcceptTextLine Is Nothing
         initializeNumberPanelPubPartsSet(bolVisible, intLeft, TxtLineNum, LblIcoLineNum, LblLineNum)
         If bolVisible Then
-            LblLineNum.Text = System.AcceptTextLine
+            LblLineNum.Text = AppGlobal.System.AcceptTextLine
             initializeNumberPanelSetNumberFont(LblLineNum, dblConvert)
             intLeft += TxtLineNum.Width + dblMargin
             If mTxtBarcode Is Nothing Then
@@ -97,10 +97,10 @@ Partial Public Class FormBasisAccept
             mTxtListNumberEnd = TxtLineNum
         End If
 
-        bolVisible = Not System.AcceptTextSex Is Nothing
+        bolVisible = Not AppGlobal.System.AcceptTextSex Is Nothing
         initializeNumberPanelPubPartsSet(bolVisible, intLeft, TxtSexCode, LblIcoSexCode, LblSexCode)
         If bolVisible Then
-            LblSexCode.Text = System.AcceptTextSex
+            LblSexCode.Text = AppGlobal.System.AcceptTextSex
             initializeNumberPanelSetNumberFont(LblSexCode, dblConvert)
             intLeft += TxtSexCode.Width + dblMargin
             If mTxtBarcode Is Nothing Then
@@ -111,10 +111,10 @@ Partial Public Class FormBasisAccept
             mTxtListNumberEnd = TxtSexCode
         End If
 
-        bolVisible = Not System.AcceptTextElect Is Nothing
+        bolVisible = Not AppGlobal.System.AcceptTextElect Is Nothing
         initializeNumberPanelPubPartsSet(bolVisible, intLeft, TxtExeDayID, LblIcoExeDayID, LblExeDayID)
         If bolVisible Then
-            LblExeDayID.Text = System.AcceptTextElect
+            LblExeDayID.Text = AppGlobal.System.AcceptTextElect
             initializeNumberPanelSetNumberFont(LblExeDayID, dblConvert)
             intLeft += TxtExeDayID.Width + dblMargin
             If mTxtBarcode Is Nothing Then
@@ -181,8 +181,8 @@ Partial Public Class FormBasisAccept
 #Region "個人情報欄のレイアウトを初期化"
     Private Sub initializePersonalPanel()
         Dim bolPluralWard As Boolean = False
-        If Not System Is Nothing Then
-            bolPluralWard = System.PluralWard
+        If Not AppGlobal.System Is Nothing Then
+            bolPluralWard = AppGlobal.System.PluralWard
         End If
         LblCountingName.Visible = bolPluralWard
         LblHCountingName.Visible = bolPluralWard
@@ -218,7 +218,7 @@ Partial Public Class FormBasisAccept
     Private Sub initializeTitlePanel(ByRef intFormIndex As Integer)
 
         ' The title panel is left untouched unless system, terminal, DB and Format all exist.
-        If system Is Nothing Then
+        If AppGlobal.System Is Nothing Then
             Exit Sub
         End If
         If terminal Is Nothing Then
@@ -253,7 +253,7 @@ Partial Public Class FormBasisAccept
         If Not MstConstituency Is Nothing Then
             ' Indexes 200-299 on a system that is not SystemBefore show the polling place name.
             ' All other cases show the accept place name.
-            If Not system.SystemBefore And (intFormIndex \ 100 = 2) Then
+            If Not AppGlobal.System.SystemBefore And (intFormIndex \ 100 = 2) Then
                 strMachinePutPlace = MstConstituency.GetPollsName(terminal.PollsCode)
             Else
                 strMachinePutPlace = MstConstituency.GetAcceptName(terminal.AcceptPlaceCode)
@@ -684,8 +684,8 @@ Partial Public Class FormBasisAccept
         Dim boolTabFocus As Boolean
         Dim boolEnterFocus As Boolean
 
-        boolTabFocus = System.AcceptUseTabFocus
-        boolEnterFocus = System.AcceptUseEnterFocus
+        boolTabFocus = AppGlobal.System.AcceptUseTabFocus
+        boolEnterFocus = AppGlobal.System.AcceptUseEnterFocus
 
         Dim cntFirst As Control
         Dim ctrFirst As IControlBasis

@@ -37,6 +37,7 @@ Partial Public Class FormBasisAccept
         世帯コード = &H10
         選挙人属性 = &H20
         会員番号 = &H40
+        全件 = 名簿番号 Or カナ氏名 Or 会員番号
     End Enum
 #End Region
 End Class

@@ -446,13 +446,13 @@ Public Class 商会_Basis
 
         ' The three distances are whole days between today's date, with the time of day dropped,
         ' and each candidate.
-        Diff_T_Day = DateDiff(DateInterval.Day, NowDateTime.ToString("yyyy/MM/dd"), ViewDate)
+        Diff_T_Day = DateDiff(DateInterval.Day, NowDateTime.Date, ViewDate)
 
         'マイナス方向の日数を取得        
-        Diff_M_Day = DateDiff(DateInterval.Day, NowDateTime.ToString("yyyy/MM/dd"), Diff_M)
+        Diff_M_Day = DateDiff(DateInterval.Day, NowDateTime.Date, Diff_M)
 
         'プラス方向の日数を取得
-        Diff_P_Day = DateDiff(DateInterval.Day, NowDateTime.ToString("yyyy/MM/dd"), Diff_P)
+        Diff_P_Day = DateDiff(DateInterval.Day, NowDateTime.Date, Diff_P)
 
         'マイナスの消去
         If Diff_T_Day.ToString()(0).Equals("-"c) Then

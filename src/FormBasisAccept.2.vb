@@ -19,7 +19,7 @@ Partial Public Class FormBasisAccept
 
 
     '変更取消確認時に使用する、投票状態の初期値
-    Private CANCEL_ENABLED_投票状態 As Nullable(Of VoteKind) = Nothing
+    Private CANCEL_ENABLED_投票状態 As String() = Nothing
     Private CANCEL_ENABLED_投票状態_MESSAGE As MessageID = MessageID.PERSONINFメモ
 
     '選挙人属性ラベル
@@ -90,8 +90,6 @@ Partial Public Class FormBasisAccept
 
     '最初呼び出された時の引数
 
-    '状態
-    Private FormState As FormAcceptStateKind = FormAcceptStateKind.UNINITIALIZE
 
     Private mIsCloseMethod As Boolean = False
 

@@ -12,10 +12,10 @@ Public Class システム動作区分
     ''' <remarks></remarks>
     Private Sub Form_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Me.Load
 
-        InitializeErrorBox(Me, System)
+        InitializeErrorBox(Me, AppGlobal.System)
 
         '現在の動作区分表示
-        Select Case System.SystemData
+        Select Case AppGlobal.System.SystemData
 
             ' These texts must equal the CmbChange items, because a save copies the chosen item
             ' text into LblNow. If no case matches, the designer text stays.
@@ -65,28 +65,28 @@ Public Class システム動作区分
 
                     Case "一般選挙・国民投票"
                         '現在のシステム区分オブジェクトに変更後の動作区分をセット
-                        System.SystemData = SystemDataKind.一般
+                        AppGlobal.System.SystemData = SystemDataKind.一般
 
                     Case "農業委員会選挙"
                         '現在のシステム区分オブジェクトに変更後の動作区分をセット
-                        System.SystemData = SystemDataKind.農業委員会
+                        AppGlobal.System.SystemData = SystemDataKind.農業委員会
 
                     Case "海区選挙"
                         '現在のシステム区分オブジェクトに変更後の動作区分をセット
-                        System.SystemData = SystemDataKind.海区
+                        AppGlobal.System.SystemData = SystemDataKind.海区
 
                     Case "財産区選挙"
                         '現在のシステム区分オブジェクトに変更後の動作区分をセット
-                        System.SystemData = SystemDataKind.財産区
+                        AppGlobal.System.SystemData = SystemDataKind.財産区
 
                     Case "土地改良区選挙"
                         '現在のシステム区分オブジェクトに変更後の動作区分をセット
-                        System.SystemData = SystemDataKind.土地改良区
+                        AppGlobal.System.SystemData = SystemDataKind.土地改良区
 
                 End Select
 
                 'システム区分DB書き込み
-                System.SaveSystemData(DB)
+                AppGlobal.System.SaveSystemData(DB)
 
                 '選挙情報最新化
                 Call loadElectionData(CmbChange.Text)

@@ -93,7 +93,7 @@ Public Class Login
         Dim vntLoginID As String
         Dim vntPassword As String
         Dim iee As MessageDialogErrorException
-        Dim mnfrm As Menu
+        Dim mnfrm As Background
         Dim fstp As 端末情報登録_接続設定
 
         ' ログインＩＤが無入力の場合エラー
@@ -109,7 +109,7 @@ Public Class Login
         iee = Nothing
         Try
             ' The password is checked only when LoginPasswordOmit is off.
-            User.Login(vntLoginID, vntPassword, DB, Not System.LoginPasswordOmit)
+            User.Login(vntLoginID, vntPassword, DB, Not AppGlobal.System.LoginPasswordOmit)
         Catch iee2 As MessageDialogErrorException
             iee = iee2
         Catch dle2 As Exception
@@ -146,7 +146,7 @@ Public Class Login
         End If
 
         ' egov運用
-        If System.SystemBefore = False AndAlso Terminal.Initialzed = False Then
+        If AppGlobal.System.SystemBefore = False AndAlso Terminal.Initialzed = False Then
             ' The automatic terminal setting runs only on first use and only for local mdb kinds.
             Select Case DB.Kind
                 Case DatabaseKind.MdbJet, DatabaseKind.MdbJetDouble
@@ -158,7 +158,7 @@ Public Class Login
             End Select
         End If
 
-        If Not System.SystemBefore Then
+        If Not AppGlobal.System.SystemBefore Then
             If Not setOutPutPath(DB.Kind) Then
                 Me.Close()
                 Return
@@ -169,7 +169,7 @@ Public Class Login
         ' stays open as owner of the menu.
         Me.Hide()
         ' メニュー画面
-        mnfrm = New Menu
+        mnfrm = New Background
         mnfrm.Show(Me)
         Return
     End Sub
@@ -231,8 +231,8 @@ Public Class Login
         If Format Is Nothing Then
             Format = New FormatValue
         End If
-        If System Is Nothing Then
-            System = New SystemSetting
+        If AppGlobal.System Is Nothing Then
+            AppGlobal.System = New SystemSetting
         End If
         If Terminal Is Nothing Then
             Terminal = New TerminalSetting
@@ -272,7 +272,7 @@ Public Class Login
             'ログアウトする(内部でログイン情報も破棄する)
             Call User.Logout()
 
-            If System.SingleSignOn Then
+            If AppGlobal.System.SingleSignOn Then
                 TxtLoginID.Enabled = True
                 TxtPassword.Enabled = True
             End If
@@ -354,13 +354,13 @@ Public Class Login
             TimNow.Enabled = False
             DisposeErrorBox()
         Else
-            If System.SingleSignOn Then
+            If AppGlobal.System.SingleSignOn Then
                 TxtLoginID.Enabled = True
                 TxtPassword.Enabled = True
             End If
             ' The password is cleared on every reshow, so returning from the menu needs a new
             ' entry.
-            If Not System.LoginPasswordOmit Then
+            If Not AppGlobal.System.LoginPasswordOmit Then
                 ' パスワード入力あり設定
                 TxtPassword.Text = String.Empty
                 TxtPassword.Focus()
@@ -370,7 +370,7 @@ Public Class Login
             End If
 
             ' Re-attached on every show because hiding disposes it.
-            InitializeErrorBox(Me, System)
+            InitializeErrorBox(Me, AppGlobal.System)
 
             showSystemInformation()
 
@@ -437,12 +437,12 @@ Public Class Login
             If intMax = 1 Then
                 drf = dtt.Rows(0)
                 vntPollsCode = GetString(drf.Item("投票区コード"))
-            ElseIf intMax > 1 AndAlso System.Initialzed Then
+            ElseIf intMax > 1 AndAlso AppGlobal.System.Initialzed Then
                 ' 複数登録されているなら、現在のファイルパスをデータ源から取得し投票区コードをみてそれで更新する
                 strDBPath = DB.GetConnectionStringMdb(0).DataSource
                 ' Paths too short to hold the code plus ".mdb" are skipped. A table with several
                 ' codes then yields no code when System is not initialized.
-                If strDBPath.Length > System.PlacePollsCode + 3 Then
+                If strDBPath.Length > AppGlobal.System.PlacePollsCode + 3 Then
                     intStart = strDBPath.LastIndexOf(".mdb")
                     ' This only holds when the path ends in ".mdb". Any other ending leaves the
                     ' polls code unset.
@@ -451,7 +451,7 @@ Public Class Login
                         ' example, "D:\vote\0123.mdb" with PlacePollsCode 4 gives intStart 12 and
                         ' Substring(8, 4) = "0123". The length check above keeps intStart -
                         ' PlacePollsCode from going negative.
-                        strDBPath = strDBPath.Substring(intStart - System.PlacePollsCode, System.PlacePollsCode)
+                        strDBPath = strDBPath.Substring(intStart - AppGlobal.System.PlacePollsCode, AppGlobal.System.PlacePollsCode)
                         strSql = "[投票区コード]=" & GetSqlStringValue(strDBPath)
                         dra = dtt.Select(strSql)
                         If dra.Length = 1 Then
@@ -578,7 +578,7 @@ Public Class Login
             valueInitializeSetting()
 
             ' システム設定の取得
-            System.GetSetting(DB)
+            AppGlobal.System.GetSetting(DB)
 
             ' 端末設定
             Terminal.GetSetting(DB)
@@ -612,7 +612,7 @@ Public Class Login
 
         mInitialized = True
 
-        InitializeErrorBox(Me, System)
+        InitializeErrorBox(Me, AppGlobal.System)
 
         ' 入力項目の初期化
         TxtLoginID.Text = String.Empty
@@ -621,7 +621,7 @@ Public Class Login
         ' 入力項目の表示
         LblLoginID.Visible = True
         TxtLoginID.Visible = True
-        If System.LoginPasswordOmit Then
+        If AppGlobal.System.LoginPasswordOmit Then
             ' パスワード不要
             LblPassword.Visible = False
             TxtPassword.Visible = False
@@ -631,11 +631,11 @@ Public Class Login
             TxtPassword.Visible = True
         End If
 
-        If System.SingleSignOn Then
+        If AppGlobal.System.SingleSignOn Then
             'SSO有効の場合
             TxtLoginID.Enabled = False
             TxtPassword.Enabled = False
-            TxtLoginID.Text = System.SingleSignOnID
+            TxtLoginID.Text = AppGlobal.System.SingleSignOnID
             BtnLogin.Visible = True
             BtnLogin.Enabled = True
             BtnSetting.Visible = False
@@ -981,7 +981,7 @@ Public Class Login
         Dim strDBPath As String
 
         ' Skipped when SystemBefore is set; the label is then cleared.
-        If Not System.SystemBefore Then
+        If Not AppGlobal.System.SystemBefore Then
 
             strSql = "SELECT DISTINCT [投票区コード] FROM [選挙人台帳];"
             Try
@@ -993,13 +993,13 @@ Public Class Login
                 If intMax = 1 Then
                     drf = dtt.Rows(0)
                     vntPollsCode = GetString(drf.Item("投票区コード"))
-                ElseIf intMax > 1 AndAlso System.Initialzed Then
+                ElseIf intMax > 1 AndAlso AppGlobal.System.Initialzed Then
                     ' 複数登録されているなら、現在のファイルパスをデータ源から取得し投票区コードをみてそれで更新する
                     strDBPath = DB.GetConnectionStringMdb(0).DataSource
-                    If strDBPath.Length > System.PlacePollsCode + 3 Then
+                    If strDBPath.Length > AppGlobal.System.PlacePollsCode + 3 Then
                         intStart = strDBPath.LastIndexOf(".mdb")
                         If intStart >= (strDBPath.Length() - 4) Then
-                            strDBPath = strDBPath.Substring(intStart - System.PlacePollsCode, System.PlacePollsCode)
+                            strDBPath = strDBPath.Substring(intStart - AppGlobal.System.PlacePollsCode, AppGlobal.System.PlacePollsCode)
                             strSql = "[投票区コード]=" & GetSqlStringValue(strDBPath)
                             dra = dtt.Select(strSql)
                             If dra.Length = 1 Then
@@ -1221,7 +1221,7 @@ Public Class Login
         Select Case dbKind
             Case DatabaseKind.SqlServer
                 ' SQL Server
-                System.ErrorLogDirPath = My.Application.Info.DirectoryPath & "\log"
+                AppGlobal.System.ErrorLogDirPath = My.Application.Info.DirectoryPath & "\log"
             Case DatabaseKind.MdbJet, DatabaseKind.MdbJetDouble
                 ' mdb
                 Dim ccb As OleDbConnectionStringBuilder
@@ -1231,20 +1231,20 @@ Public Class Login
                 ' "1" means the folder of the mdb file plus "\log", for example "D:\vote\0123.mdb"
                 ' gives "D:\vote\log". "0" means the application folder. Any other value is kept
                 ' as a typed path. With "1" and an empty data source the value stays "1".
-                If System.ErrorLogDirPath.Equals("1") And strPath.Length > 0 Then
+                If AppGlobal.System.ErrorLogDirPath.Equals("1") And strPath.Length > 0 Then
                     ' 選挙人台帳に書き込み
-                    System.ErrorLogDirPath = Path.GetDirectoryName(ccb.DataSource) & "\log"
-                ElseIf System.ErrorLogDirPath.Equals("0") Then
+                    AppGlobal.System.ErrorLogDirPath = Path.GetDirectoryName(ccb.DataSource) & "\log"
+                ElseIf AppGlobal.System.ErrorLogDirPath.Equals("0") Then
                     ' アプリケーションフォルダ
-                    System.ErrorLogDirPath = My.Application.Info.DirectoryPath & "\log"
+                    AppGlobal.System.ErrorLogDirPath = My.Application.Info.DirectoryPath & "\log"
                 Else
                     ' 手入力
-                    System.ErrorLogDirPath = System.ErrorLogDirPath
+                    AppGlobal.System.ErrorLogDirPath = AppGlobal.System.ErrorLogDirPath
                 End If
         End Select
 
         ' ログ出力パス書き込み
-        System.RefreshSetting()
+        AppGlobal.System.RefreshSetting()
 
         ' Always True. The setting is written back for every database kind.
         Return bolRet

@@ -1120,35 +1120,35 @@ Module Module1
         RetStr = ""
 
         If B_cd.tk_no <> 0 And Trim(strData(0)) <> "" Then
-            BarCD(B_cd.tk_no - 1) = Format(Val(strData(0)), StrDup(B_cd.tk, "0"))
+            BarCD(B_cd.tk_no - 1) = Strings.Format(Val(strData(0)), StrDup(B_cd.tk, "0"))
             RetCnt = RetCnt + 1
         End If
         If B_cd.bo_no <> 0 And Trim(strData(1)) <> "" Then
-            BarCD(B_cd.bo_no - 1) = Format(Val(strData(1)), StrDup(B_cd.bo, "0"))
+            BarCD(B_cd.bo_no - 1) = Strings.Format(Val(strData(1)), StrDup(B_cd.bo, "0"))
             RetCnt = RetCnt + 1
         End If
         If B_cd.pj_no <> 0 And Trim(strData(2)) <> "" Then
-            BarCD(B_cd.pj_no - 1) = Format(Val(strData(2)), StrDup(B_cd.pj, "0"))
+            BarCD(B_cd.pj_no - 1) = Strings.Format(Val(strData(2)), StrDup(B_cd.pj, "0"))
             RetCnt = RetCnt + 1
         End If
         If B_cd.gy_no <> 0 And Trim(strData(3)) <> "" Then
-            BarCD(B_cd.gy_no - 1) = Format(Val(strData(3)), StrDup(B_cd.gy, "0"))
+            BarCD(B_cd.gy_no - 1) = Strings.Format(Val(strData(3)), StrDup(B_cd.gy, "0"))
             RetCnt = RetCnt + 1
         End If
         If B_cd.sx_no <> 0 And Trim(strData(4)) <> "" Then
-            BarCD(B_cd.sx_no - 1) = Format(Val(strData(4)), StrDup(B_cd.sx, "0"))
+            BarCD(B_cd.sx_no - 1) = Strings.Format(Val(strData(4)), StrDup(B_cd.sx, "0"))
             RetCnt = RetCnt + 1
         End If
         If B_cd.ex_no <> 0 And Trim(strData(5)) <> "" Then
-            BarCD(B_cd.ex_no - 1) = Format(Val(strData(5)), StrDup(B_cd.ex, "0"))
+            BarCD(B_cd.ex_no - 1) = Strings.Format(Val(strData(5)), StrDup(B_cd.ex, "0"))
             RetCnt = RetCnt + 1
         End If
         If B_cd.kj_no <> 0 And Trim(strData(6)) <> "" Then
-            BarCD(B_cd.kj_no - 1) = Format(Val(strData(6)), StrDup(B_cd.kj, "0"))
+            BarCD(B_cd.kj_no - 1) = Strings.Format(Val(strData(6)), StrDup(B_cd.kj, "0"))
             RetCnt = RetCnt + 1
         End If
         If B_cd.mb_no <> 0 And Trim(strData(7)) <> "" Then
-            BarCD(B_cd.mb_no - 1) = Format(Val(strData(7)), StrDup(B_cd.mb, "0"))
+            BarCD(B_cd.mb_no - 1) = Strings.Format(Val(strData(7)), StrDup(B_cd.mb, "0"))
             RetCnt = RetCnt + 1
         End If
 

@@ -265,8 +265,8 @@ Partial Public Class 商会帳票 : Inherits 帳票_Basis
                 End If
 
                 'ページ番号０埋めフォーマット
-                MstString = IIf(DispNumber(MstTable.Rows(i).Item("頁番号")) < 0, "", Format(MstTable.Rows(i).Item("頁番号"), "0000"))
-                MstString = MstString & Format(MstTable.Rows(i).Item("行番号"), "0000")
+                MstString = IIf(DispNumber(MstTable.Rows(i).Item("頁番号")) < 0, "", Strings.Format(MstTable.Rows(i).Item("頁番号"), "0000"))
+                MstString = MstString & Strings.Format(MstTable.Rows(i).Item("行番号"), "0000")
 
                 ''セル設定（前半）
                 If OldItemCount Mod pagestep < pagestep / 2 Then

@@ -47,7 +47,7 @@ Public Class 投票状況
                         If Not Trim(_i_tok_0.Text) = "" Then
 
                             ' コードの場合0を先行させる
-                            _i_tok_0.Text = Right("0000" & Trim(_i_tok_0.Text), B_cd.tk)
+                            _i_tok_0.Text = Strings.Right("0000" & Trim(_i_tok_0.Text), B_cd.tk)
 
                             ' 存在チェック
                             mySQL = "select * from 投票区マスタ where c_key='" & Replace(_i_tok_0.Text, "'", "''") & "';"
@@ -69,7 +69,7 @@ Public Class 投票状況
                         If Not Trim(_i_tok_1.Text) = "" Then
 
                             ' コードの場合0を先行させる
-                            _i_tok_1.Text = Right("0000" & Trim(_i_tok_1.Text), B_cd.tk)
+                            _i_tok_1.Text = Strings.Right("0000" & Trim(_i_tok_1.Text), B_cd.tk)
 
                             ' 存在チェック
                             mySQL = "select * from 投票区マスタ where c_key='" & Replace(_i_tok_1.Text, "'", "''") & "';"
@@ -110,7 +110,7 @@ Public Class 投票状況
                 If Not Trim(_i_tok_0.Text) = "" Then
 
                     ' コードの場合0を先行させる
-                    _i_tok_0.Text = Right("0000" & Trim(_i_tok_0.Text), B_cd.tk)
+                    _i_tok_0.Text = Strings.Right("0000" & Trim(_i_tok_0.Text), B_cd.tk)
 
                     ' 存在チェック
                     mySQL = "select * from 投票区マスタ where c_key='" & Replace(_i_tok_0.Text, "'", "''") & "';"
@@ -130,7 +130,7 @@ Public Class 投票状況
                 If Not Trim(_i_tok_1.Text) = "" Then
 
                     ' コードの場合0を先行させる
-                    _i_tok_1.Text = Right("0000" & Trim(_i_tok_1.Text), B_cd.tk)
+                    _i_tok_1.Text = Strings.Right("0000" & Trim(_i_tok_1.Text), B_cd.tk)
 
                     ' 存在チェック
                     mySQL = "select * from 投票区マスタ where c_key='" & Replace(_i_tok_1.Text, "'", "''") & "';"
@@ -525,8 +525,8 @@ Public Class 投票状況
                     For J = 0 To myTable.Rows.Count() - 1
                         If Not IsDBNull(myTable.Rows(J).Item("CD").Value) And _
                         myTable.Rows(J).Item("CD").Value <> 0 Then
-                            If Left(myTable.Rows(J).Item("CD").Value, 3) = "131" Then
-                                KENSU(I, CShort(Right(myTable.Rows(J).Item("CD").Value, 2))) = myTable.Rows(J).Item("CNT").Value
+                            If Strings.Left(myTable.Rows(J).Item("CD").Value, 3) = "131" Then
+                                KENSU(I, CShort(Strings.Right(myTable.Rows(J).Item("CD").Value, 2))) = myTable.Rows(J).Item("CNT").Value
                             Else
                                 KENSU(I, 24) = KENSU(I, 24) + myTable.Rows(J).Item("CNT").Value
                             End If
@@ -547,8 +547,8 @@ Public Class 投票状況
                 For I = 0 To myTable.Rows.Count() - 1
                     If Not IsDBNull(myTable.Rows(I).Item("CD").Value) And _
                     myTable.Rows(I).Item("CD").Value <> 0 Then
-                        If Left(myTable.Rows(I).Item("CD").Value, 3) = "131" Then
-                            KENSU(3, CShort(Right(myTable.Rows(I).Item("CD").Value, 2))) = myTable.Rows(I).Item("CNT").Value
+                        If Strings.Left(myTable.Rows(I).Item("CD").Value, 3) = "131" Then
+                            KENSU(3, CShort(Strings.Right(myTable.Rows(I).Item("CD").Value, 2))) = myTable.Rows(I).Item("CNT").Value
                         Else
                             KENSU(3, 24) = KENSU(3, 24) + myTable.Rows(I).Item("CNT").Value
                         End If
@@ -1135,8 +1135,8 @@ Public Class 投票状況
                             ' last two digits. All other nonzero codes are added together in
                             ' column 24. A "131" code ending in 24 therefore shares column 24, and
                             ' one ending in 00 lands in column 0, which is never written.
-                            If Left(myTable.Rows(J).Item("CD").ToString, 3) = "131" Then
-                                KENSU(I, GetInteger(Right(myTable.Rows(J).Item("CD").ToString, 2), 0)) = GetInteger(myTable.Rows(J).Item("CNT"), 0)
+                            If Strings.Left(myTable.Rows(J).Item("CD").ToString, 3) = "131" Then
+                                KENSU(I, GetInteger(Strings.Right(myTable.Rows(J).Item("CD").ToString, 2), 0)) = GetInteger(myTable.Rows(J).Item("CNT"), 0)
                             Else
                                 KENSU(I, 24) = KENSU(I, 24) + GetInteger(myTable.Rows(J).Item("CNT"), 0)
                             End If
@@ -1157,8 +1157,8 @@ Public Class 投票状況
                 For I = 0 To myTable.Rows.Count() - 1
                     If Not IsDBNull(myTable.Rows(I).Item("CD")) And _
                     Not GetInteger(myTable.Rows(I).Item("CD"), 0) = 0 Then
-                        If Left(myTable.Rows(I).Item("CD").ToString, 3) = "131" Then
-                            KENSU(3, GetInteger(Right(myTable.Rows(I).Item("CD").ToString, 2), 0)) = GetInteger(myTable.Rows(I).Item("CNT"), 0)
+                        If Strings.Left(myTable.Rows(I).Item("CD").ToString, 3) = "131" Then
+                            KENSU(3, GetInteger(Strings.Right(myTable.Rows(I).Item("CD").ToString, 2), 0)) = GetInteger(myTable.Rows(I).Item("CNT"), 0)
                         Else
                             KENSU(3, 24) = KENSU(3, 24) + GetInteger(myTable.Rows(I).Item("CNT"), 0)
                         End If

@@ -23,7 +23,7 @@ Partial Public Class 情報修正_投票情報修正
         Dim strBox_1 As String
         Dim strBox_2 As String
 
-        clearControlInput()
+        clearControlInput(False)
         strWork = String.Empty
         bIsSuccess = True
         ' The grid layout is fixed. Column 0 holds the item label, column 1 the stored value and

@@ -50,7 +50,7 @@ Partial Public Class ホスト連携_ホスト転送
 	End Sub
 	Private Sub ホスト連携_ホスト転送_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
 		'フォームが表示されるときに実行する項目！！
-		Call InitializeErrorBox(Me , System)
+		Call InitializeErrorBox(Me , AppGlobal.System)
 		Call 画面初期設定( )
 	End Sub
 

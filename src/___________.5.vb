@@ -295,7 +295,7 @@ Partial Public Class ホスト連携_ホスト転送
 
         ' Types starting with "T" go to TstrT and skip padding, but the length cut below still
         ' applies.
-        If Left(obj転送項目.変換区分, 1) = "T" Then
+        If Strings.Left(obj転送項目.変換区分, 1) = "T" Then
             str出力 = TstrT(obj転送項目, objDR, bln有効異動データ有無チェック, bln異動出力データあり, bln投票出力データあり, bln次結合, str結合)
         Else
             Select Case obj転送項目.変換区分
@@ -308,7 +308,7 @@ Partial Public Class ホスト連携_ホスト転送
                     str出力 = AppGlobal.Format.ToJP(mdat抽出実行日, "gyyMMdd")
                     ' Meiji to Heisei become a letter, and other eras keep their first character;
                     ' the result replaces the first two characters of the ToJP value.
-                    Select Case Left(str出力, 1)
+                    Select Case Strings.Left(str出力, 1)
                         Case Is = "明"
                             str年号 = "M"
                         Case Is = "大"
@@ -318,7 +318,7 @@ Partial Public Class ホスト連携_ホスト転送
                         Case Is = "平"
                             str年号 = "H"
                         Case Else
-                            str年号 = Left(str出力, 1)
+                            str年号 = Strings.Left(str出力, 1)
                     End Select
                     str出力 = str年号 & Mid(str出力, 3)
                 Case Is = "Dw"
@@ -326,7 +326,7 @@ Partial Public Class ホスト連携_ホスト転送
                     str年号 = ""
                     str出力 = AppGlobal.Format.ToJP(mdat抽出実行日, "gyyMMdd")
                     ' Same as "DW", but the era becomes a digit from 1 to 4.
-                    Select Case Left(str出力, 1)
+                    Select Case Strings.Left(str出力, 1)
                         Case Is = "明"
                             str年号 = "1"
                         Case Is = "大"
@@ -336,7 +336,7 @@ Partial Public Class ホスト連携_ホスト転送
                         Case Is = "平"
                             str年号 = "4"
                         Case Else
-                            str年号 = Left(str出力, 1)
+                            str年号 = Strings.Left(str出力, 1)
                     End Select
                     str出力 = str年号 & Mid(str出力, 3)
                 Case Is = "ZS"
@@ -375,7 +375,7 @@ Partial Public Class ホスト連携_ホスト転送
 
         If int結合桁数 >= 1 Then
             If str出力.Length > int結合桁数 Then
-                str出力 = Left(str出力, int結合桁数)
+                str出力 = Strings.Left(str出力, int結合桁数)
             End If
         End If
 
@@ -493,7 +493,7 @@ Partial Public Class ホスト連携_ホスト転送
                     End Select
                 '３＝転入
                 Case 2
-                    If Right(mobj異動事由(int引数).str異動事由種別, 1) = "0" Then
+                    If Strings.Right(mobj異動事由(int引数).str異動事由種別, 1) = "0" Then
                         Select Case mobj異動事由(int引数).str異動事由コード
                             Case Is = "11", "12", "13"
                             Case Else
@@ -502,7 +502,7 @@ Partial Public Class ホスト連携_ホスト転送
                     End If
                 '４＝転出
                 Case 3
-                    If Right(mobj異動事由(int引数).str異動事由種別, 1) = "1" Then
+                    If Strings.Right(mobj異動事由(int引数).str異動事由種別, 1) = "1" Then
                         str対象事由 = mobj異動事由(int引数).str異動事由名
                     End If
 
@@ -707,7 +707,7 @@ Partial Public Class ホスト連携_ホスト転送
                 If str異動先自治体コード <> "" Then
                     ' Matching first two digits of the municipality codes give 13 and differing
                     ' ones give 12; an empty 稼動自治体コード always gives 13.
-                    If mstr稼動自治体コード = "" OrElse Left(str異動先自治体コード, 2) = Left(mstr稼動自治体コード, 2) Then
+                    If mstr稼動自治体コード = "" OrElse Strings.Left(str異動先自治体コード, 2) = Strings.Left(mstr稼動自治体コード, 2) Then
                         str出力 = "13"
                     Else
                         str出力 = "12"

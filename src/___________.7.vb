@@ -82,10 +82,6 @@ Partial Public Class 情報修正_投票情報修正
 
 #Region "変数宣言"
 
-    ' チェックコードの有効な投票区のパターンマッチ表現
-    Private USE_POLLS_CODE() As String
-    ' チェックコードの有効な窓口のパターンマッチ表現
-    Private USE_WINDOW_CODE() As String
 
 #Region "検索検索条件格納用変数"
     Private mKeyPersonNumber As Long '個人管理番号
