@@ -11,8 +11,10 @@ Public Class Background
     Inherits FormBasis
 
     Private Const FORM_NAME As String = "Background"
-    Private Const MENU_BUTTON_WIDTH As Integer = 180
+    Private Const MENU_BUTTON_WIDTH As Integer = 200
     Private Const MENU_BUTTON_HEIGHT As Integer = 40
+    Private Const MENU_BUTTON_COLUMNS As Integer = 4
+    Private Const MENU_GROUP_WIDTH As Integer = 130
 
     ''' <summary>
     ''' メニューの項目(機能番号、表示名、画面の作成)
@@ -47,6 +49,7 @@ Public Class Background
         Me.StartPosition = FormStartPosition.CenterScreen
         Me.WindowState = FormWindowState.Maximized
         Me.MinimumSize = New Size(800, 600)
+        Me.Size = New Size(1024, 768)
         Me.Font = New Font("MS UI Gothic", 12.0F, FontStyle.Regular, GraphicsUnit.Point)
         Me.BackColor = Color.FromArgb(230, 236, 244)
         mDefaultBackColor = Me.BackColor
@@ -103,22 +106,31 @@ Public Class Background
         mLblUser.Margin = New Padding(3, 0, 3, 12)
         pnlMenu.Controls.Add(mLblUser)
 
+        ' グループごとに1行(グループ名と、折り返して並ぶボタン)
         Dim pnlRow As FlowLayoutPanel = Nothing
         Dim strGroup As String = Nothing
         For Each entry As MenuEntry In mEntries
             If Not entry.Group.Equals(strGroup) Then
                 strGroup = entry.Group
+                Dim pnlGroup As New FlowLayoutPanel()
+                pnlGroup.AutoSize = True
+                pnlGroup.AutoSizeMode = AutoSizeMode.GrowAndShrink
+                pnlGroup.WrapContents = False
                 Dim lblGroup As New Label()
-                lblGroup.AutoSize = True
+                lblGroup.AutoSize = False
+                lblGroup.Size = New Size(MENU_GROUP_WIDTH, MENU_BUTTON_HEIGHT)
+                lblGroup.TextAlign = ContentAlignment.MiddleLeft
                 lblGroup.Font = New Font(Me.Font, FontStyle.Bold)
                 lblGroup.Text = strGroup
-                lblGroup.Margin = New Padding(3, 9, 3, 0)
-                pnlMenu.Controls.Add(lblGroup)
+                pnlGroup.Controls.Add(lblGroup)
                 pnlRow = New FlowLayoutPanel()
                 pnlRow.AutoSize = True
                 pnlRow.AutoSizeMode = AutoSizeMode.GrowAndShrink
-                pnlRow.WrapContents = False
-                pnlMenu.Controls.Add(pnlRow)
+                pnlRow.WrapContents = True
+                pnlRow.MaximumSize = New Size((MENU_BUTTON_WIDTH + 6) * MENU_BUTTON_COLUMNS, 0)
+                pnlRow.Margin = New Padding(0)
+                pnlGroup.Controls.Add(pnlRow)
+                pnlMenu.Controls.Add(pnlGroup)
             End If
             Dim btn As New Button()
             btn.Text = entry.Text

@@ -375,6 +375,7 @@ Public Class FormBasis
     Private Function createMessageBox(ByVal frmOwner As Form, ByVal strMessage As String, ByVal icoMessage As Icon, ByVal bolQuestion As Boolean, ByVal bolDefaultOk As Boolean) As MessageDialog
         Dim dlg As New MessageDialog()
         If frmOwner Is Nothing Then frmOwner = Me
+        If frmOwner.Visible Then dlg.Owner = frmOwner
         dlg.SetFormColor(frmOwner)
         dlg.Text = frmOwner.Text
         If dlg.Text.Trim().Length < 1 Then

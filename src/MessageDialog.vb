@@ -270,6 +270,8 @@ Public Class MessageDialog
         mResultMessage = DialogResult.None
         mSoundPlayed = False
         arrangeControls()
+        ' 所属フォームがない場合は画面の中央に表示する
+        If Me.Owner Is Nothing Then Me.StartPosition = FormStartPosition.CenterScreen
         Me.ShowDialog()
         If mMessageClear Then
             mMessageText = String.Empty
@@ -306,8 +308,10 @@ Public Class MessageDialog
         Dim intWidth As Integer = Math.Max(intLeft + szMessage.Width + MARGIN_SIZE, (BUTTON_WIDTH + MARGIN_SIZE) * 2 + MARGIN_SIZE)
 
         Dim strSource As String = If(mMessageSource, String.Empty)
-        mTxtSource.Visible = mMessageSourceVisible AndAlso strSource.Length > 0
-        If mTxtSource.Visible Then
+        ' 表示前のフォームでは子コントロールの Visible は常に False を返すため、判定は変数で行う
+        Dim bolSourceVisible As Boolean = mMessageSourceVisible AndAlso strSource.Length > 0
+        mTxtSource.Visible = bolSourceVisible
+        If bolSourceVisible Then
             intWidth = Math.Max(intWidth, MESSAGE_MAX_WIDTH + MARGIN_SIZE * 2)
             mTxtSource.Text = strSource.Replace(vbCrLf, vbLf).Replace(vbLf, Environment.NewLine)
             mTxtSource.Location = New Point(MARGIN_SIZE, intBottom + MARGIN_SIZE)
@@ -349,6 +353,10 @@ Public Class MessageDialog
 
     Protected Overrides Sub OnShown(ByVal e As EventArgs)
         MyBase.OnShown(e)
+        ' 所属フォームの中央に置いた結果が画面からはみ出す場合は画面内に収める
+        Dim area As Rectangle = Screen.FromControl(Me).WorkingArea
+        Me.Location = New Point(Math.Max(area.Left, Math.Min(Me.Left, area.Right - Me.Width)), _
+                                Math.Max(area.Top, Math.Min(Me.Top, area.Bottom - Me.Height)))
         If mCancelVisible AndAlso Not mFocusSetOk Then
             mButtonCancel.Select()
         Else

@@ -1,5 +1,5 @@
-' SQL Server の代役 (a stand-in for SQL Server): 127.0.0.1 で TDS の接続を受ける小さなサーバー。
-' データは SQLite のファイルに置く。ファイルが新しいときはスキーマのスクリプト (T-SQL, GO で区切る) を流す。
+' A stand-in for SQL Server: a small TDS server on 127.0.0.1 keeping its data in an SQLite file.
+' A new data file gets the schema script (T-SQL, batches separated by GO lines).
 Imports System.IO
 Imports System.Net
 Imports System.Net.Sockets
@@ -8,8 +8,8 @@ Imports System.Threading
 
 Module Program
     ''' <summary>
-    ''' SqlServer.exe --db データファイル [--schema スキーマ.sql] [--port 14330] [--trace on]
-    ''' (--trace on: 受けた文を標準エラーに書く)
+    ''' SqlServer.exe --db FILE [--schema SCRIPT.sql] [--port 14330] [--trace on]
+    ''' (--trace on writes each received batch to stderr)
     ''' </summary>
     Function Main(args As String()) As Integer
         Dim options As New Dictionary(Of String, String) From {{"--port", "14330"}}

@@ -1,10 +1,10 @@
-' SQL Server の代役 (a stand-in for SQL Server): データを SQLite (served package SQLitePCLRaw) のファイルに置き、
-' 書き換えた文を実行して、列を表の定義の型 (int, bit, nvarchar, datetime …) で返す。
+' A stand-in for SQL Server: keeps the data in an SQLite file (served package SQLitePCLRaw), runs the
+' translated statements and returns columns with the types the schema declares (int, bit, nvarchar, datetime …).
 Imports System.Globalization
 Imports System.Text.RegularExpressions
 Imports SQLitePCL
 
-''' <summary>結果セットの列: 名前と SQL Server の型 (型名, 長さ (-1 は max), 精度, 小数桁)</summary>
+''' <summary>A result column: name and SQL Server type (name, length (-1: max), precision, scale)</summary>
 Friend Class ColumnType
     Friend Name As String
     Friend Type As String
@@ -13,15 +13,15 @@ Friend Class ColumnType
     Friend Scale As Integer
 End Class
 
-''' <summary>1 文の結果</summary>
+''' <summary>The result of one statement</summary>
 Friend Class StatementResult
     Friend Columns As New List(Of ColumnType)
     Friend Rows As New List(Of Object())
-    ''' <summary>INSERT/UPDATE/DELETE の件数 (ほかの文は -1)</summary>
+    ''' <summary>Rows touched by INSERT/UPDATE/DELETE (-1 for other statements)</summary>
     Friend Affected As Integer = -1
 End Class
 
-''' <summary>SQL Server のエラー番号つきのエラー</summary>
+''' <summary>An error with its SQL Server error number</summary>
 Friend Class StoreException
     Inherits Exception
     Friend ReadOnly Number As Integer
@@ -31,13 +31,13 @@ Friend Class StoreException
     End Sub
 End Class
 
-''' <summary>1 つの接続の SQLite。接続ごとに開くので、トランザクションも接続ごとになる。</summary>
+''' <summary>SQLite for one client connection, so each connection has its own transaction.</summary>
 Friend Class SqliteStore
     Implements IDisposable
 
     Private Shared ReadOnly mAlterColumn As New Regex("^ALTER\s+TABLE\s+(\S+)\s+ALTER\s+COLUMN\s+(\S+)\s+(.+)$", RegexOptions.IgnoreCase Or RegexOptions.Singleline)
     Private Shared ReadOnly mStoredDate As New Regex("^\d{4}-\d\d-\d\d \d\d:\d\d:\d\d\.\d{3}$")
-    ''' <summary>文字列型の列の名前 (DDL のあとに作り直す)</summary>
+    ''' <summary>Names of text columns (rebuilt after DDL)</summary>
     Private Shared mTextColumns As HashSet(Of String)
     Private mDb As sqlite3
     Private ReadOnly mDatabase As String
@@ -46,8 +46,8 @@ Friend Class SqliteStore
         raw.SetProvider(New SQLite3Provider_e_sqlite3())
     End Sub
 
-    ''' <param name="path">SQLite のファイル</param>
-    ''' <param name="database">ログインのデータベース名 (DB_NAME())</param>
+    ''' <param name="path">the SQLite file</param>
+    ''' <param name="database">the login's database name (DB_NAME())</param>
     Friend Sub New(path As String, database As String)
         mDatabase = database
         Check(raw.sqlite3_open(path, mDb))
@@ -71,14 +71,14 @@ Friend Class SqliteStore
         Check(raw.sqlite3_exec(mDb, sql))
     End Sub
 
-    ''' <summary>T-SQL のバッチを書き換えて実行する (スキーマのスクリプト用)。</summary>
+    ''' <summary>Translates and runs a T-SQL batch (the schema script).</summary>
     Friend Sub ExecuteBatch(batch As String)
         For Each statement In Translator.Translate(batch, TextColumns())
             Execute(statement, Nothing, Nothing)
         Next
     End Sub
 
-    ''' <summary>文字列型 (char, text) と宣言された列の名前。+ の書き換えに使う。</summary>
+    ''' <summary>Columns declared char or text, for translating +.</summary>
     Friend Function TextColumns() As HashSet(Of String)
         If mTextColumns Is Nothing Then
             Dim names As New HashSet(Of String)(StringComparer.OrdinalIgnoreCase)
@@ -91,8 +91,8 @@ Friend Class SqliteStore
     End Function
 
     ''' <summary>
-    ''' 書き換えた 1 文を実行する。パラメータ (@名前) は parameters から結びつける。
-    ''' cancel が True を返したら (アテンション) 行の読み出しをやめる。
+    ''' Runs one translated statement, binding @name parameters from parameters.
+    ''' Stops reading rows when cancel returns True (attention).
     ''' </summary>
     Friend Function Execute(sql As String, parameters As IDictionary(Of String, Object), cancel As Func(Of Boolean)) As StatementResult
         Dim result As New StatementResult
@@ -133,7 +133,7 @@ Friend Class SqliteStore
         Return result
     End Function
 
-    ''' <summary>ALTER TABLE t ALTER COLUMN c 型: 表の定義の列の型を書き換える (SQLite の文書にある writable_schema の手順)。</summary>
+    ''' <summary>ALTER TABLE t ALTER COLUMN c type: rewrites the column in the table's definition (SQLite's documented writable_schema steps).</summary>
     Private Sub AlterColumn(table As String, column As String, definition As String)
         Dim p As New Dictionary(Of String, Object) From {{"@t", table}}
         Dim rows As List(Of Object()) = Execute("SELECT sql FROM sqlite_master WHERE type = 'table' AND name = @t COLLATE NOCASE", p, Nothing).Rows
@@ -149,31 +149,25 @@ Friend Class SqliteStore
         mTextColumns = Nothing
     End Sub
 
-    ''' <summary>列の型: 表の列なら宣言された型、式なら値から決める (整数 → int/bigint, 実数 → float, 日時の形の文字列 → datetime)。</summary>
+    ''' <summary>A table column has its declared type; an expression's type comes from its values (int/bigint, float, datetime text, nvarchar).</summary>
     Private Shared Function ResolveType(stmt As sqlite3_stmt, c As Integer, rows As List(Of Object())) As ColumnType
         Dim column As New ColumnType With {.Name = raw.sqlite3_column_name(stmt, c).utf8_to_string()}
         Dim declared As String = raw.sqlite3_column_decltype(stmt, c).utf8_to_string()
         If declared Is Nothing Then
-            ' 別名のない式の列は SQL Server と同じく名前なし
+            ' an expression without an alias has no name, as in SQL Server
             If Not Regex.IsMatch(column.Name, "^\w+$") Then column.Name = ""
-            Dim kinds As New HashSet(Of String)
-            Dim longest As Integer = 0
-            For Each row In rows
-                Dim v As Object = row(c)
-                If TypeOf v Is Long Then
-                    kinds.Add(If(CLng(v) > Integer.MaxValue OrElse CLng(v) < Integer.MinValue, "bigint", "int"))
-                ElseIf TypeOf v Is Double Then
-                    kinds.Add("float")
-                ElseIf TypeOf v Is String Then
-                    kinds.Add(If(mStoredDate.IsMatch(CStr(v)), "datetime", "nvarchar"))
-                    longest = Math.Max(longest, CStr(v).Length)
-                ElseIf v IsNot Nothing Then
-                    kinds.Add("varbinary")
-                End If
-            Next
-            declared = If({"varbinary(max)", "nvarchar", "float", "bigint", "int", "datetime"}.FirstOrDefault(Function(k) kinds.Contains(k.Split("("c)(0))), "nvarchar")
-            If declared = "nvarchar" Then declared = If(longest > 4000, "nvarchar(max)", "nvarchar(4000)")
-            If kinds.Contains("datetime") AndAlso kinds.Contains("nvarchar") Then declared = "nvarchar(4000)"
+            Dim values As List(Of Object) = rows.Select(Function(row) row(c)).Where(Function(v) v IsNot Nothing).ToList()
+            If values.Any(Function(v) TypeOf v Is Byte()) Then
+                declared = "varbinary(max)"
+            ElseIf values.Count > 0 AndAlso values.All(Function(v) TypeOf v Is String AndAlso mStoredDate.IsMatch(CStr(v))) Then
+                declared = "datetime"
+            ElseIf values.Count = 0 OrElse values.Any(Function(v) TypeOf v Is String) Then
+                declared = If(values.Any(Function(v) ToText(v).Length > 4000), "nvarchar(max)", "nvarchar(4000)")
+            ElseIf values.Any(Function(v) TypeOf v Is Double) Then
+                declared = "float"
+            Else
+                declared = If(values.Any(Function(v) CLng(v) > Integer.MaxValue OrElse CLng(v) < Integer.MinValue), "bigint", "int")
+            End If
         End If
         Dim m As Match = Regex.Match(declared, "^\[?(\w+)\]?\s*(?:\(\s*(\w+)\s*(?:,\s*(\d+))?)?")
         column.Type = m.Groups(1).Value.ToLowerInvariant()
@@ -194,7 +188,7 @@ Friend Class SqliteStore
         Return Nothing
     End Function
 
-    ''' <summary>パラメータの値を結びつける。日時は SQLite に置く形の文字列、真偽は 1/0。</summary>
+    ''' <summary>Binds a parameter: date-times as stored text, booleans as 1/0.</summary>
     Private Shared Sub Bind(stmt As sqlite3_stmt, i As Integer, value As Object)
         If value Is Nothing OrElse TypeOf value Is DBNull Then
             raw.sqlite3_bind_null(stmt, i)
@@ -213,7 +207,7 @@ Friend Class SqliteStore
         End If
     End Sub
 
-    ''' <summary>SQL 関数を登録する。f は引数 (Nothing, Long, Double, String, Byte()) から値を返す。</summary>
+    ''' <summary>Registers an SQL function; f maps the arguments (Nothing, Long, Double, String, Byte()) to the value.</summary>
     Private Sub AddFunction(name As String, count As Integer, f As Func(Of Object(), Object))
         raw.sqlite3_create_function(mDb, name, count, Nothing,
             Sub(ctx As sqlite3_context, user As Object, args As sqlite3_value())
@@ -248,7 +242,7 @@ Friend Class SqliteStore
         Return Convert.ToString(v, CultureInfo.InvariantCulture)
     End Function
 
-    ''' <summary>T_CONVERT('型', 値[, スタイル]): CONVERT と CAST。日時を文字列にするときはスタイル (111, 112, 120 …) に従う。</summary>
+    ''' <summary>T_CONVERT('type', x[, style]) for CONVERT and CAST; date-times become text in the style (111, 112, 120 …).</summary>
     Private Shared Function ConvertValue(a As Object()) As Object
         Dim type As String = CStr(a(0)).ToLowerInvariant()
         Dim v As Object = a(1)
@@ -260,8 +254,7 @@ Friend Class SqliteStore
             Dim s As String = ToText(v)
             Dim d As DateTime? = If(TypeOf v Is String AndAlso (style <> 0 OrElse mStoredDate.IsMatch(s)), ParseDate(s), Nothing)
             If d.HasValue Then
-                Dim styles As New Dictionary(Of Integer, String) From {{23, "yyyy-MM-dd"}, {101, "MM/dd/yyyy"}, {102, "yyyy.MM.dd"}, {103, "dd/MM/yyyy"},
-                    {108, "HH:mm:ss"}, {111, "yyyy/MM/dd"}, {112, "yyyyMMdd"}, {120, "yyyy-MM-dd HH:mm:ss"}, {121, DATE_FORMAT}}
+                Dim styles As New Dictionary(Of Integer, String) From {{111, "yyyy/MM/dd"}, {112, "yyyyMMdd"}, {120, "yyyy-MM-dd HH:mm:ss"}, {121, DATE_FORMAT}}
                 If styles.ContainsKey(style) Then
                     s = d.Value.ToString(styles(style), CultureInfo.InvariantCulture)
                 Else
@@ -284,7 +277,7 @@ Friend Class SqliteStore
         Return number
     End Function
 
-    ''' <summary>SQLite の結果コードがエラーなら、SQL Server のエラー番号をつけて投げる。</summary>
+    ''' <summary>Throws an SQLite error code as StoreException with an SQL Server error number.</summary>
     Private Sub Check(rc As Integer)
         If rc = raw.SQLITE_OK OrElse rc = raw.SQLITE_ROW OrElse rc = raw.SQLITE_DONE Then Exit Sub
         Dim message As String = raw.sqlite3_errmsg(mDb).utf8_to_string()

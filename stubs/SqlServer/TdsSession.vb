@@ -1,13 +1,13 @@
-' SQL Server の代役 (a stand-in for SQL Server): 1 つのクライアント接続と TDS 7.4 でやりとりする。
-' PRELOGIN (暗号化なし), LOGIN7 (LOGINACK と ENVCHANGE), SQL バッチ, RPC sp_executesql, トランザクション要求,
-' アテンションを扱う。エラーは ERROR トークンで返す (SqlClient が SqlException にする)。
+' A stand-in for SQL Server: one client connection speaking TDS 7.4 (the part Mono's SqlClient uses):
+' PRELOGIN (no encryption), LOGIN7 (LOGINACK, ENVCHANGE), SQL batches, RPC sp_executesql, transaction
+' manager requests and attention. Errors go back as ERROR tokens (SqlClient raises SqlException).
 Imports System.IO
 Imports System.Net.Sockets
 Imports System.Text
 
-''' <summary>1 つのクライアント接続</summary>
+''' <summary>One client connection</summary>
 Friend Class TdsSession
-    ''' <summary>受けた文を標準エラーに書く (--trace on)</summary>
+    ''' <summary>Write each received batch to stderr (--trace on)</summary>
     Friend Shared Trace As Boolean
     Private Shared mLastSpid As Integer = 50
     Private ReadOnly mClient As TcpClient
@@ -28,7 +28,7 @@ Friend Class TdsSession
         mSpid = Threading.Interlocked.Increment(mLastSpid)
     End Sub
 
-    ''' <summary>接続が閉じるまで要求を読み、応答を返す。</summary>
+    ''' <summary>Reads requests and answers them until the connection closes.</summary>
     Friend Sub Run()
         Try
             Do
@@ -38,7 +38,7 @@ Friend Class TdsSession
                 Dim r As New BinaryReader(New MemoryStream(message))
                 mAttention = False
                 If (status And 8) <> 0 AndAlso mStore IsNot Nothing Then
-                    ' 接続プールから再び使われる接続: 残ったトランザクションを戻す
+                    ' A pooled connection being reused: roll back what is left open
                     If mStore.InTransaction Then mStore.Exec("ROLLBACK")
                     EnvChange(18, New Byte() {0}, New Byte() {0})
                 End If
@@ -63,7 +63,7 @@ Friend Class TdsSession
         End Try
     End Sub
 
-    ''' <summary>パケットを EOM まで読み、つないだ中身を返す。接続が閉じたら Nothing。</summary>
+    ''' <summary>Reads packets up to EOM and returns their joined data; Nothing when the connection closed.</summary>
     Private Function ReadMessage(ByRef type As Integer, ByRef status As Integer) As Byte()
         Dim body As New MemoryStream
         Do
@@ -91,7 +91,7 @@ Friend Class TdsSession
         Return buffer
     End Function
 
-    ''' <summary>書きためた応答を、パケットの大きさに分けて送る (種別 4: 表形式の結果)。</summary>
+    ''' <summary>Sends the buffered response in packets of the negotiated size (type 4, tabular result).</summary>
     Private Sub Send()
         Dim data As Byte() = mOut.ToArray()
         mOut.SetLength(0)
@@ -109,7 +109,7 @@ Friend Class TdsSession
     End Sub
 
     ''' <summary>
-    ''' 応答を待つクライアントが送ってくるのはアテンション (取り消し) だけなので、届いていれば読んで覚える。
+    ''' A client waiting for a response only sends attention (cancel): if something arrived, read and note it.
     ''' </summary>
     Private Function Attention() As Boolean
         If Not mAttention AndAlso mStream.DataAvailable Then
@@ -120,7 +120,7 @@ Friend Class TdsSession
         Return mAttention
     End Function
 
-    ''' <summary>PRELOGIN の応答: VERSION, ENCRYPTION (2: 暗号化しない), INSTOPT, THREADID, MARS (位置と長さはビッグエンディアン)</summary>
+    ''' <summary>PRELOGIN response: VERSION, ENCRYPTION (2: not supported), INSTOPT, THREADID, MARS (big-endian offsets)</summary>
     Private Sub PreLogin()
         Dim options As Byte()() = {New Byte() {11, 0, 8, &H34, 0, 0}, New Byte() {2}, New Byte() {0}, New Byte() {}, New Byte() {0}}
         Dim offset As Integer = options.Length * 5 + 1
@@ -134,7 +134,7 @@ Friend Class TdsSession
         Next
     End Sub
 
-    ''' <summary>LOGIN7: パケットの大きさとデータベース名を読み、SQLite を開いて LOGINACK を返す。ユーザーとパスワードは問わない。</summary>
+    ''' <summary>LOGIN7: reads packet size and database, opens SQLite, answers LOGINACK. Any user and password are accepted.</summary>
     Private Sub Login(message As Byte())
         mPacketSize = Math.Max(512, Math.Min(32767, BitConverter.ToInt32(message, 8)))
         Dim database As String = Encoding.Unicode.GetString(message, BitConverter.ToUInt16(message, 68), BitConverter.ToUInt16(message, 70) * 2)
@@ -152,7 +152,7 @@ Friend Class TdsSession
         Done(&HFD, 0, 0, 0)
     End Sub
 
-    ''' <summary>SQL バッチ (rpc が False) または sp_executesql の文 (rpc が True) を実行して結果を書く。</summary>
+    ''' <summary>Runs a SQL batch, or the statement of sp_executesql (rpc True), and writes the results.</summary>
     Private Sub Batch(text As String, parameters As Dictionary(Of String, Object), rpc As Boolean)
         Dim status As Integer = 0
         If Trace Then Console.Error.WriteLine("[" & mSpid & "] " & text & If(parameters Is Nothing, "", " -- " & String.Join(", ", parameters.Select(Function(p) p.Key & "=" & Convert.ToString(p.Value)))))
@@ -183,7 +183,7 @@ Friend Class TdsSession
         End If
     End Sub
 
-    ''' <summary>COLMETADATA と ROW を書く。</summary>
+    ''' <summary>Writes COLMETADATA and the ROWs.</summary>
     Private Sub WriteResult(result As StatementResult)
         W.Write(CByte(&H81))
         W.Write(CUShort(result.Columns.Count))
@@ -201,7 +201,7 @@ Friend Class TdsSession
         Next
     End Sub
 
-    ''' <summary>RPC: sp_executesql (手続き番号 10 または名前) の文とパラメータを読んで実行する。</summary>
+    ''' <summary>RPC: reads sp_executesql (procedure id 10 or the name) with its parameters and runs it.</summary>
     Private Sub Rpc(r As BinaryReader)
         SkipHeaders(r)
         Dim nameLength As Integer = r.ReadUInt16()
@@ -228,31 +228,23 @@ Friend Class TdsSession
         Batch(CStr(values(0)), parameters, True)
     End Sub
 
-    ''' <summary>トランザクション要求 (種別 14): 開始 5, コミット 7, ロールバック 8, セーブポイント 9。記述子は ENVCHANGE 8/9/10 で返す。</summary>
+    ''' <summary>Transaction manager request (type 14): begin 5, commit 7, rollback 8; descriptors in ENVCHANGE 8/9/10.</summary>
     Private Sub TransactionRequest(r As BinaryReader)
         SkipHeaders(r)
         Dim request As Integer = r.ReadUInt16()
         Dim status As Integer = 0
+        Dim descriptor As Byte() = New Byte() {8}.Concat(BitConverter.GetBytes(mTransaction + If(request = 5, 1, 0))).ToArray()
         Try
-            If request = 5 Then r.ReadByte()
-            Dim name As String = If(r.BaseStream.Position < r.BaseStream.Length, Encoding.Unicode.GetString(r.ReadBytes(r.ReadByte() * 2)), "")
-            Select Case request
-                Case 5
-                    mStore.Exec("BEGIN")
-                    mTransaction += 1
-                    EnvChange(8, New Byte() {8}.Concat(BitConverter.GetBytes(mTransaction)).ToArray(), New Byte() {0})
-                Case 7, 8
-                    If name <> "" Then
-                        mStore.Exec("ROLLBACK TO """ & name.Replace("""", """""") & """")
-                    Else
-                        If mStore.InTransaction Then mStore.Exec(If(request = 7, "COMMIT", "ROLLBACK"))
-                        EnvChange(If(request = 7, 9, 10), New Byte() {0}, New Byte() {8}.Concat(BitConverter.GetBytes(mTransaction)).ToArray())
-                    End If
-                Case 9
-                    mStore.Exec("SAVEPOINT """ & name.Replace("""", """""") & """")
-                Case Else
-                    Throw New StoreException(8003, "The transaction manager request " & request & " is not supported.")
-            End Select
+            If request = 5 Then
+                mStore.Exec("BEGIN")
+                mTransaction += 1
+                EnvChange(8, descriptor, New Byte() {0})
+            ElseIf request = 7 OrElse request = 8 Then
+                If mStore.InTransaction Then mStore.Exec(If(request = 7, "COMMIT", "ROLLBACK"))
+                EnvChange(If(request = 7, 9, 10), New Byte() {0}, descriptor)
+            Else
+                Throw New StoreException(8003, "The transaction manager request " & request & " is not supported.")
+            End If
         Catch ex As StoreException
             ErrorToken(ex.Number, ex.Message)
             status = 2
@@ -260,17 +252,17 @@ Friend Class TdsSession
         Done(&HFD, status, 0, 0)
     End Sub
 
-    ''' <summary>ALL_HEADERS (全体の長さ 4 バイトで始まる) を読み飛ばす。</summary>
+    ''' <summary>Skips ALL_HEADERS (starts with its total length).</summary>
     Private Shared Sub SkipHeaders(r As BinaryReader)
         r.BaseStream.Position = r.ReadInt32()
     End Sub
 
-    ''' <summary>B_VARCHAR: 文字数 1 バイトと UTF-16</summary>
+    ''' <summary>B_VARCHAR: one byte of length in characters, then UTF-16</summary>
     Private Shared Function Text(s As String) As Byte()
         Return {CByte(s.Length)}.Concat(Encoding.Unicode.GetBytes(s)).ToArray()
     End Function
 
-    ''' <summary>ENVCHANGE: 新しい値と古い値 (どちらも長さつき)</summary>
+    ''' <summary>ENVCHANGE with new and old value (each with its length)</summary>
     Private Sub EnvChange(type As Integer, newValue As Byte(), oldValue As Byte())
         W.Write(CByte(&HE3))
         W.Write(CUShort(1 + newValue.Length + oldValue.Length))
@@ -279,7 +271,7 @@ Friend Class TdsSession
         W.Write(oldValue)
     End Sub
 
-    ''' <summary>DONE (&amp;HFD), DONEPROC (&amp;HFE), DONEINPROC (&amp;HFF)。状態: 1 続きあり, 2 エラー, &amp;H10 件数あり, &amp;H20 アテンション</summary>
+    ''' <summary>DONE (&amp;HFD), DONEPROC (&amp;HFE), DONEINPROC (&amp;HFF). Status: 1 more, 2 error, &amp;H10 count, &amp;H20 attention</summary>
     Private Sub Done(token As Integer, status As Integer, command As Integer, count As Long)
         W.Write(CByte(token))
         W.Write(CUShort(status))
@@ -287,7 +279,7 @@ Friend Class TdsSession
         W.Write(count)
     End Sub
 
-    ''' <summary>ERROR トークン (重大度 16)</summary>
+    ''' <summary>ERROR token (severity 16)</summary>
     Private Sub ErrorToken(number As Integer, message As String)
         Dim server As Byte() = Text("SqlServer")
         Dim body As Byte() = Encoding.Unicode.GetBytes(message)

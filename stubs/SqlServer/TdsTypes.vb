@@ -1,17 +1,17 @@
-' SQL Server の代役 (a stand-in for SQL Server): TDS の型 (TYPE_INFO) と値の読み書き。
-' 列は宣言された型で返す: tinyint/smallint/int/bigint, bit, float/real, decimal/numeric, money, datetime,
-' nchar/nvarchar/ntext (UTF-16), char/varchar/text (照合順序 Japanese_CI_AS のコードページ 932), binary。
+' A stand-in for SQL Server: TDS types (TYPE_INFO) and values. Columns go back with their declared types:
+' tinyint/smallint/int/bigint, bit, float/real, decimal/numeric, money, datetime, binary, nchar/nvarchar/ntext
+' (UTF-16) and char/varchar/text (code page 932 of the collation Japanese_CI_AS).
 Imports System.Globalization
 Imports System.IO
 Imports System.Text
 
 Friend Module TdsTypes
-    ''' <summary>既定の照合順序 Japanese_CI_AS (LCID 0x411, 大文字小文字を区別しない)</summary>
+    ''' <summary>The collation Japanese_CI_AS (LCID 0x411, ignore case)</summary>
     Friend ReadOnly Collation As Byte() = {&H11, &H4, &H10, 0, 0}
     Private ReadOnly mAnsi As Encoding = Encoding.GetEncoding(932)
     Private ReadOnly mBaseDate As New DateTime(1900, 1, 1)
 
-    ''' <summary>型の種類: int, bit, float, decimal, money, datetime, binary, ansi (char/varchar/text), unicode (ほか)</summary>
+    ''' <summary>Type kind: int, bit, float, decimal, money, datetime, binary, ansi (char/varchar/text), unicode (others)</summary>
     Private Function Kind(type As String) As String
         Select Case type
             Case "tinyint", "smallint", "int", "integer", "bigint" : Return "int"
@@ -26,12 +26,12 @@ Friend Module TdsTypes
         Return "unicode"
     End Function
 
-    ''' <summary>max 型 (PLP で送る) か</summary>
+    ''' <summary>A max type (sent as PLP)?</summary>
     Private Function IsMax(c As ColumnType) As Boolean
         Return c.Length = -1 OrElse c.Type = "text" OrElse c.Type = "ntext" OrElse c.Type = "image"
     End Function
 
-    ''' <summary>COLMETADATA の TYPE_INFO を書く。</summary>
+    ''' <summary>Writes the TYPE_INFO of COLMETADATA.</summary>
     Friend Sub WriteTypeInfo(w As BinaryWriter, c As ColumnType)
         Dim size As Integer = If(c.Type = "tinyint", 1, If(c.Type = "smallint", 2, If(c.Type = "bigint", 8, 4)))
         Select Case Kind(c.Type)
@@ -50,7 +50,7 @@ Friend Module TdsTypes
         End Select
     End Sub
 
-    ''' <summary>ROW の 1 つの値を書く。SQLite の値 (Nothing, Long, Double, String, Byte()) を列の型に直す。直せない値は NULL。</summary>
+    ''' <summary>Writes one ROW value, converting the SQLite value (Nothing, Long, Double, String, Byte()) to the column's type, else NULL.</summary>
     Friend Sub WriteValue(w As BinaryWriter, c As ColumnType, v As Object)
         Dim kind As String = TdsTypes.Kind(c.Type)
         Dim number As Decimal? = ToNumber(v)
@@ -86,7 +86,7 @@ Friend Module TdsTypes
             ElseIf data Is Nothing Then
                 w.Write(ULong.MaxValue)
             Else
-                ' PLP: 全体の長さ, 1 つのかたまり (長さつき), 終わり (長さ 0)
+                ' PLP: total length, one chunk, terminator
                 w.Write(CULng(data.Length))
                 If data.Length > 0 Then w.Write(data.Length)
                 w.Write(data)
@@ -97,20 +97,19 @@ Friend Module TdsTypes
         If data IsNot Nothing Then w.Write(data)
     End Sub
 
-    ''' <summary>数として読める値 (整数, 実数, 数の文字列, true/false) を Decimal にする。</summary>
+    ''' <summary>A value readable as a number (integer, real, numeric text) as Decimal</summary>
     Private Function ToNumber(v As Object) As Decimal?
         Dim d As Decimal
         If TypeOf v Is Long Then Return CLng(v)
         If TypeOf v Is Double Then Return If(Math.Abs(CDbl(v)) < 7.9E+28, CDec(v), New Decimal?())
         If TypeOf v Is String AndAlso Decimal.TryParse(CStr(v).Trim(), NumberStyles.Float, CultureInfo.InvariantCulture, d) Then Return d
-        If TypeOf v Is String AndAlso {"TRUE", "FALSE"}.Contains(CStr(v).Trim().ToUpperInvariant()) Then Return If(CStr(v).Trim().ToUpperInvariant() = "TRUE", 1, 0)
         Return Nothing
     End Function
 
-    ''' <summary>RPC のパラメータの TYPE_INFO と値を読む。NULL は Nothing。</summary>
+    ''' <summary>Reads an RPC parameter's TYPE_INFO and value; NULL is Nothing.</summary>
     Friend Function ReadParameter(r As BinaryReader) As Object
         Dim type As Integer = r.ReadByte()
-        ' 長さを持たない型 (int1, bit, int2, int4, int8, real, float, money4, money, datetime4, datetime) は長さつきの型に読みかえる
+        ' fixed-length types (int1, bit, int2, int4, int8, real, float, money4, money, datetime4, datetime) as their nullable types
         Dim index As Integer = Array.IndexOf(New Integer() {&H30, &H32, &H34, &H38, &H7F, &H3B, &H3E, &H7A, &H3C, &H3A, &H3D}, type)
         Dim length As Integer = If(index < 0, 0, {1, 1, 2, 4, 8, 4, 8, 4, 8, 4, 8}(Math.Max(index, 0)))
         If index >= 0 Then type = {&H26, &H68, &H26, &H26, &H26, &H6D, &H6D, &H6E, &H6E, &H6F, &H6F}(index)
@@ -132,7 +131,7 @@ Friend Module TdsTypes
                     Case Else : Return New Guid(r.ReadBytes(16))
                 End Select
             Case &H6A, &H6C
-                ' decimal, numeric: 符号と 16 バイトまでの整数
+                ' decimal, numeric: sign and an integer of up to 16 bytes
                 Dim scale As Byte = r.ReadBytes(3)(2)
                 length = r.ReadByte()
                 If length = 0 Then Return Nothing
@@ -140,7 +139,7 @@ Friend Module TdsTypes
                 Dim magnitude As Byte() = r.ReadBytes(length - 1).Concat(New Byte(15) {}).ToArray()
                 Return New Decimal(BitConverter.ToInt32(magnitude, 0), BitConverter.ToInt32(magnitude, 4), BitConverter.ToInt32(magnitude, 8), Not positive, scale)
             Case &H28, &H2A
-                ' date, datetime2: 時刻 (10^-scale 秒) と 0001-01-01 からの日数 3 バイト
+                ' date, datetime2: time in 10^-scale seconds, then 3 bytes of days since 0001-01-01
                 Dim scale As Integer = If(type = &H28, 0, r.ReadByte())
                 length = r.ReadByte()
                 If length = 0 Then Return Nothing
@@ -174,7 +173,7 @@ Friend Module TdsTypes
         Throw New StoreException(8016, "Parameter type 0x" & type.ToString("X2") & " is not supported.")
     End Function
 
-    ''' <summary>文字列のパラメータ: nchar/nvarchar/ntext は UTF-16、char/varchar/text は照合順序のコードページ。</summary>
+    ''' <summary>Text parameters: UTF-16 for nchar/nvarchar/ntext, the collation's code page for char/varchar/text</summary>
     Private Function Decode(type As Integer, collation As Byte(), data As Byte()) As Object
         If data Is Nothing OrElse collation Is Nothing Then Return data
         If type = &HE7 OrElse type = &HEF OrElse type = &H63 Then Return Encoding.Unicode.GetString(data)

@@ -1,20 +1,19 @@
-' SQL Server の代役 (a stand-in for SQL Server): プログラムが送る T-SQL を SQLite の SQL に書き換える。
-' 扱うのはプログラムが使う形だけ: [角かっこ], TOP n, GETDATE(), CONVERT/CAST, ISNULL, LEN, LEFT/RIGHT, N'…',
-' 文字列の +, CREATE VIEW v AS (…), ALTER TABLE … ADD CONSTRAINT, TRUNCATE TABLE, SYSOBJECTS,
-' INFORMATION_SCHEMA.TABLES, COLLATE, CLUSTERED, ON [PRIMARY], SET/USE (何もしない)。
+' A stand-in for SQL Server: translates the T-SQL the program sends into SQLite, only the shapes it uses:
+' [brackets], TOP n, GETDATE(), CONVERT/CAST, ISNULL, LEN, LEFT/RIGHT, N'…', + on strings,
+' CREATE VIEW v AS (…), ALTER TABLE … ADD CONSTRAINT / ALTER COLUMN, TRUNCATE TABLE, SYSOBJECTS,
+' INFORMATION_SCHEMA.TABLES, COLLATE, CLUSTERED, ON [PRIMARY]; SET/USE/PRINT do nothing.
 Imports System.Globalization
 Imports System.Text.RegularExpressions
 
 ''' <summary>
-''' T-SQL のバッチを文に分け、トークン単位で SQLite の文に書き換える。
-''' 日時は SQLite に 'yyyy-MM-dd HH:mm:ss.fff' の文字列で置くので、日付の形の文字列リテラルもその形に直す。
+''' Splits a T-SQL batch into statements and rewrites them token by token. Date-time values are kept
+''' as 'yyyy-MM-dd HH:mm:ss.fff' text, so date literals ('yyyy/MM/dd …') are brought to that form.
 ''' </summary>
 Friend Module Translator
-    ''' <summary>SQLite に置く日時の形</summary>
+    ''' <summary>How date-times are stored in SQLite</summary>
     Friend Const DATE_FORMAT As String = "yyyy-MM-dd HH:mm:ss.fff"
 
     Private ReadOnly mDateText As New Regex("^(\d{4})[/-](\d{1,2})[/-](\d{1,2})(?:[ T](\d{1,2}):(\d{1,2})(?::(\d{1,2})(?:\.(\d{1,7}))?)?)?$")
-    Private ReadOnly mTypeName As New Regex("^(n?(var)?char|n?text|(tiny|small|big)?int|bit|float|real|decimal|numeric|(small)?money|(small)?datetime2?|date|time|(var)?binary|image|uniqueidentifier|sysname)$", RegexOptions.IgnoreCase)
     Private ReadOnly mTextFunctions As New HashSet(Of String)(StringComparer.OrdinalIgnoreCase) From {
         "LEFT", "RIGHT", "T_LEFT", "T_RIGHT", "SUBSTRING", "SUBSTR", "LTRIM", "RTRIM", "TRIM", "UPPER", "LOWER", "REPLACE"}
     Private ReadOnly mClauseWords As New HashSet(Of String)(StringComparer.OrdinalIgnoreCase) From {
@@ -23,9 +22,9 @@ Friend Module Translator
     Private Const TABLES As String = "(SELECT DB_NAME() AS TABLE_CATALOG, 'dbo' AS TABLE_SCHEMA, name AS TABLE_NAME, CASE type WHEN 'view' THEN 'VIEW' ELSE 'BASE TABLE' END AS TABLE_TYPE FROM sqlite_master WHERE type IN ('table','view') AND name NOT LIKE 'sqlite%')"
 
     ''' <summary>
-    ''' バッチを ; で文に分けて書き換える。何もしない文 (SET, USE, PRINT) は返さない。
+    ''' Splits the batch at ; and translates each statement; SET, USE and PRINT are dropped.
     ''' </summary>
-    ''' <param name="textColumns">文字列型の列の名前 (+ を文字列の連結とみなすかの判断に使う)</param>
+    ''' <param name="textColumns">names of text columns (to tell string + from numeric +)</param>
     Friend Function Translate(batch As String, textColumns As ICollection(Of String)) As List(Of String)
         Dim result As New List(Of String)
         Dim statement As New List(Of String)
@@ -45,7 +44,7 @@ Friend Module Translator
         Return result
     End Function
 
-    ''' <summary>SQL をトークン (文字列, [名前], 語, 記号, 空白 " ") に分ける。コメントは空白に、N'…' は '…' にする。</summary>
+    ''' <summary>Tokens: strings, [names], words, symbols, " " for blanks and comments; N'…' becomes '…'.</summary>
     Friend Function Tokenize(sql As String) As List(Of String)
         Dim t As New List(Of String)
         Dim i As Integer = 0
@@ -97,13 +96,13 @@ Friend Module Translator
         Return t
     End Function
 
-    ''' <summary>[名前] や "名前" の囲みを外す。</summary>
+    ''' <summary>[name] or "name" → name</summary>
     Friend Function Unbracket(name As String) As String
         If name.Length >= 2 AndAlso (name(0) = "["c OrElse name(0) = """"c) Then Return name.Substring(1, name.Length - 2)
         Return name
     End Function
 
-    ''' <summary>'yyyy/MM/dd[ HH:mm[:ss[.fff]]]' などの日付の文字列を日時にする。日付の形でなければ Nothing。</summary>
+    ''' <summary>Reads 'yyyy/MM/dd[ HH:mm[:ss[.fff]]]', 'yyyy-MM-dd …' or 'yyyyMMdd'; Nothing for other text.</summary>
     Friend Function ParseDate(text As String) As DateTime?
         Dim m As Match = mDateText.Match(text.Trim())
         Dim d As DateTime
@@ -121,11 +120,11 @@ Friend Module Translator
         Return Nothing
     End Function
 
-    ''' <summary>CREATE TABLE の文の中の 1 列の定義を置き換える (ALTER COLUMN)。</summary>
+    ''' <summary>Replaces one column's definition in a CREATE TABLE statement (ALTER COLUMN).</summary>
     Friend Function ReplaceColumn(createSql As String, column As String, definition As String) As String
         Dim t As List(Of String) = Tokenize(createSql)
         Dim open As Integer = t.IndexOf("(")
-        Dim close As Integer = Match(t, open)
+        Dim close As Integer = Unclosed(t, open + 1)
         Dim start As Integer = open + 1
         Dim depth As Integer = 0
         For k As Integer = open + 1 To close
@@ -144,7 +143,7 @@ Friend Module Translator
         Return String.Concat(t)
     End Function
 
-    ''' <summary>1 文を書き換える。何もしない文なら Nothing。</summary>
+    ''' <summary>Translates one statement; Nothing for one that does nothing.</summary>
     Private Function TranslateStatement(t As List(Of String), textColumns As ICollection(Of String)) As String
         While t.Count > 0 AndAlso t(0) = " "
             t.RemoveAt(0)
@@ -155,7 +154,6 @@ Friend Module Translator
         If t.Count = 0 Then Return Nothing
         Dim first As String = t(0).ToUpperInvariant()
         If first = "SET" OrElse first = "USE" OrElse first = "PRINT" Then Return Nothing
-        Dim isDdl As Boolean = (first = "CREATE" OrElse first = "ALTER")
 
         Dim i As Integer = 0
         While i < t.Count
@@ -164,64 +162,31 @@ Friend Module Translator
             Dim n As Integer = NextSig(t, i)
             Dim isWord As Boolean = Char.IsLetter(s(0)) OrElse s(0) = "_"c OrElse s(0) = "@"c
             If s(0) = "'"c Then
-                ' 日付の文字列リテラルは SQLite に置く形にそろえる
+                ' date literals in the stored form
                 Dim d As DateTime? = If(s.Contains("/"), ParseDate(s.Substring(1, s.Length - 2)), Nothing)
                 If d.HasValue Then t(i) = "'" & d.Value.ToString(DATE_FORMAT) & "'"
             ElseIf s = "+" Then
-                If IsTextOperand(t, PrevSig(t, i), True, textColumns) OrElse IsTextOperand(t, n, False, textColumns) Then t(i) = "||"
+                ' a number on either side makes it numeric, as in SQL Server
+                If Not (Char.IsDigit(Tok(t, PrevSig(t, i)) & "x", 0) OrElse Char.IsDigit(Tok(t, n) & "x", 0)) AndAlso
+                    (IsTextOperand(t, PrevSig(t, i), True, textColumns) OrElse IsTextOperand(t, n, False, textColumns)) Then t(i) = "||"
             ElseIf isWord AndAlso u = "TOP" AndAlso {"SELECT", "DISTINCT", "ALL"}.Contains(Tok(t, PrevSig(t, i)).ToUpperInvariant()) Then
-                ' TOP n → 同じ SELECT の終わりに LIMIT n
-                Dim last As Integer = If(Tok(t, n) = "(", Match(t, n), n)
+                ' TOP n → LIMIT n at the end of the same SELECT
+                Dim last As Integer = If(Tok(t, n) = "(", Unclosed(t, n + 1), n)
                 Dim count As String = String.Concat(t.GetRange(n, last - n + 1))
                 t.RemoveRange(i, last - i + 1)
-                Dim k As Integer = i
-                Dim depth As Integer = 0
-                While k < t.Count AndAlso Not (t(k) = ")" AndAlso depth = 0)
-                    If t(k) = "(" Then depth += 1
-                    If t(k) = ")" Then depth -= 1
-                    k += 1
-                End While
-                t.Insert(k, " LIMIT " & count & If(k < t.Count, " ", ""))
+                t.Insert(Unclosed(t, i), " LIMIT " & count & " ")
                 Continue While
-            ElseIf isWord AndAlso Tok(t, n) = "(" AndAlso {"GETDATE", "ISNULL", "LEN", "LEFT", "RIGHT", "SCOPE_IDENTITY"}.Contains(u) Then
-                t(i) = New Dictionary(Of String, String) From {{"GETDATE", "T_GETDATE"}, {"ISNULL", "IFNULL"}, {"LEN", "T_LEN"},
-                    {"LEFT", "T_LEFT"}, {"RIGHT", "T_RIGHT"}, {"SCOPE_IDENTITY", "last_insert_rowid"}}(u)
-            ElseIf isWord AndAlso u = "@@IDENTITY" Then
-                t(i) = "last_insert_rowid()"
+            ElseIf isWord AndAlso Tok(t, n) = "(" AndAlso {"GETDATE", "ISNULL", "LEN", "LEFT", "RIGHT"}.Contains(u) Then
+                t(i) = If(u = "ISNULL", "IFNULL", "T_" & u)
             ElseIf isWord AndAlso Tok(t, n) = "(" AndAlso (u = "CONVERT" OrElse u = "CAST") Then
-                ' CONVERT(型, 値[, スタイル]) と CAST(値 AS 型) → T_CONVERT('型', 値[, スタイル])
-                Dim close As Integer = Match(t, n)
-                Dim typeStart, typeEnd As Integer
-                If u = "CONVERT" Then
-                    typeStart = n + 1
-                    typeEnd = typeStart
-                    While typeEnd < close AndAlso t(typeEnd) <> ","
-                        typeEnd += 1
-                    End While
-                Else
-                    typeEnd = close
-                    typeStart = close
-                    Dim depth As Integer = 0
-                    For k As Integer = close - 1 To n + 1 Step -1
-                        If t(k) = ")" Then depth += 1
-                        If t(k) = "(" Then depth -= 1
-                        If depth = 0 AndAlso t(k).ToUpperInvariant() = "AS" Then
-                            typeStart = k + 1
-                            Exit For
-                        End If
-                    Next
-                End If
+                ' CONVERT(type, x[, style]) and CAST(x AS type) → T_CONVERT('type', x[, style])
+                Dim close As Integer = Unclosed(t, n + 1)
+                Dim cast As Boolean = (u = "CAST")
+                Dim typeStart As Integer = If(cast, t.FindLastIndex(close, close - n, Function(x) x.ToUpperInvariant() = "AS") + 1, n + 1)
+                Dim typeEnd As Integer = If(cast, close, t.FindIndex(n, Function(x) x = ","))
                 Dim typeText As String = "'" & String.Concat(t.GetRange(typeStart, typeEnd - typeStart).Select(AddressOf Unbracket)).Trim() & "'"
-                If u = "CONVERT" Then
-                    t.RemoveRange(typeStart, typeEnd - typeStart)
-                    t.Insert(typeStart, typeText)
-                ElseIf typeStart = close Then
-                    i += 1
-                    Continue While
-                Else
-                    t.RemoveRange(typeStart - 1, typeEnd - typeStart + 1)
-                    t.InsertRange(n + 1, {typeText, ","})
-                End If
+                t.RemoveRange(typeStart - If(cast, 1, 0), typeEnd - typeStart + If(cast, 1, 0))
+                t.InsertRange(n + 1, If(cast, {typeText, ","}, {typeText}))
                 t(i) = "T_CONVERT"
             ElseIf u = "SYSOBJECTS" OrElse (u = "INFORMATION_SCHEMA" AndAlso Tok(t, n) = "." AndAlso Unbracket(Tok(t, n + 1)).ToUpperInvariant() = "TABLES") Then
                 If u <> "SYSOBJECTS" Then t.RemoveRange(i + 1, 2)
@@ -232,7 +197,7 @@ Friend Module Translator
                 t.RemoveRange(i, 2)
                 Continue While
             ElseIf isWord AndAlso u = "COLLATE" Then
-                ' 大文字小文字を区別しない照合順序は NOCASE、ほかは SQLite の既定
+                ' case-insensitive collations → NOCASE, others → SQLite's default
                 If Tok(t, n).ToUpperInvariant().Contains("_CI") Then
                     t(n) = "NOCASE"
                 Else
@@ -242,31 +207,26 @@ Friend Module Translator
             ElseIf isWord AndAlso (u = "CLUSTERED" OrElse u = "NONCLUSTERED") Then
                 t.RemoveAt(i)
                 Continue While
-            ElseIf isWord AndAlso (u = "ON" OrElse u = "TEXTIMAGE_ON") AndAlso Unbracket(Tok(t, n)).ToUpperInvariant() = "PRIMARY" AndAlso Tok(t, NextSig(t, n)).ToUpperInvariant() <> "KEY" Then
+            ElseIf isWord AndAlso u = "ON" AndAlso Unbracket(Tok(t, n)).ToUpperInvariant() = "PRIMARY" AndAlso Tok(t, NextSig(t, n)).ToUpperInvariant() <> "KEY" Then
                 t.RemoveRange(i, n - i + 1)
                 Continue While
-            ElseIf isWord AndAlso u = "WITH" AndAlso Tok(t, n) = "(" Then
-                ' テーブルヒント WITH (NOLOCK) や索引の WITH (…) は除く
-                t.RemoveRange(i, Match(t, n) - i + 1)
-                Continue While
-            ElseIf isDdl AndAlso s(0) = "["c AndAlso mTypeName.IsMatch(u) AndAlso (PrevSig(t, i) >= 0 AndAlso (t(PrevSig(t, i))(0) = "["c OrElse Char.IsLetter(t(PrevSig(t, i))(0)))) Then
-                t(i) = Unbracket(s)
             End If
             i += 1
         End While
 
         Dim sql As String = String.Concat(t)
-        ' TRUNCATE TABLE → DELETE FROM (前のコメントで件数を返さない文にする: SQL Server の TRUNCATE と同じ)
+        ' TRUNCATE TABLE → DELETE FROM; the comment keeps it from reporting a row count, as TRUNCATE does
         sql = Regex.Replace(sql, "^TRUNCATE\s+TABLE\s+", "/* TRUNCATE */ DELETE FROM ", RegexOptions.IgnoreCase)
-        ' ALTER TABLE t ADD CONSTRAINT n PRIMARY KEY (列) → 一意索引
+        ' ALTER TABLE t ADD CONSTRAINT n PRIMARY KEY (cols) → a unique index
         sql = Regex.Replace(sql, "^ALTER\s+TABLE\s+(.+?)\s+ADD\s+CONSTRAINT\s+(\S+)\s+(?:PRIMARY\s+KEY|UNIQUE)\s*(\(.*\))\s*$", "CREATE UNIQUE INDEX $2 ON $1 $3", RegexOptions.IgnoreCase Or RegexOptions.Singleline)
         ' CREATE VIEW v AS (SELECT …) → CREATE VIEW v AS SELECT …
         Dim view As Match = Regex.Match(sql, "^(CREATE\s+VIEW\s+.+?\s+AS)\s*\((.*)\)$", RegexOptions.IgnoreCase Or RegexOptions.Singleline)
-        If view.Success AndAlso Match(Tokenize(view.Groups(2).Value), -1) < 0 Then sql = view.Groups(1).Value & " " & view.Groups(2).Value
+        Dim inner As List(Of String) = Tokenize(view.Groups(2).Value)
+        If view.Success AndAlso Unclosed(inner, 0) = inner.Count Then sql = view.Groups(1).Value & " " & view.Groups(2).Value
         Return sql
     End Function
 
-    ''' <summary>+ の隣の項が文字列か (文字列リテラル, 文字列型の列, 文字列を返す関数)。</summary>
+    ''' <summary>Is the operand next to + text (a string literal, a text column, a function returning text)?</summary>
     Private Function IsTextOperand(t As List(Of String), i As Integer, left As Boolean, textColumns As ICollection(Of String)) As Boolean
         Dim s As String = Tok(t, i)
         If s = "" Then Return False
@@ -311,18 +271,18 @@ Friend Module Translator
         Return i
     End Function
 
-    ''' <summary>i の "(" に対応する ")" の位置。i が -1 なら、先頭から見て閉じすぎる ")" の位置 (なければ -1)。</summary>
-    Private Function Match(t As List(Of String), i As Integer) As Integer
-        Dim depth As Integer = If(i < 0, 1, 0)
-        For k As Integer = Math.Max(i, 0) To t.Count - 1
+    ''' <summary>First ")" closing more than opened from start (else t.Count); from after a "(", its match.</summary>
+    Private Function Unclosed(t As List(Of String), start As Integer) As Integer
+        Dim depth As Integer = 0
+        For k As Integer = start To t.Count - 1
             If t(k) = "(" Then depth += 1
             If t(k) = ")" Then depth -= 1
-            If depth = 0 Then Return k
+            If depth < 0 Then Return k
         Next
-        Return If(i < 0, -1, t.Count - 1)
+        Return t.Count
     End Function
 
-    ''' <summary>i の ")" に対応する "(" の位置。</summary>
+    ''' <summary>The "(" matching the ")" at i</summary>
     Private Function MatchBack(t As List(Of String), i As Integer) As Integer
         Dim depth As Integer = 0
         For k As Integer = i To 0 Step -1
