@@ -35,7 +35,7 @@ Public Class TerminalSetting
             New SettingStore.Item("PrintOathLabelAbsentS", strID, 25, GetType(Integer), 0), _
             New SettingStore.Item("PrintOathLabelRepresentNameS", strID, 26, GetType(String), String.Empty), _
             New SettingStore.Item("LabelLayoutAbsent", strID, 27, GetType(String), String.Empty), _
-            New SettingStore.Item("CheckSetting", strID, 4, GetType(CheckSettingKind), CheckSettingKind.ALWAYS) _
+            New SettingStore.Item("CheckSetting", strID, 4, GetType(CheckSettingKind), CheckSettingKind.FORCE) _
         })
     End Sub
 
@@ -63,7 +63,7 @@ Public Class TerminalSetting
         End Get
     End Property
 
-    ''' <summary>接続できないときにデータベース接続の設定を求めるか</summary>
+    ''' <summary>接続できないときにデータベース接続の設定を求めるか（設定を読めていない端末は毎回求める）</summary>
     Public ReadOnly Property CheckSetting() As CheckSettingKind
         Get
             Return CType(mStore.GetValue("CheckSetting"), CheckSettingKind)
