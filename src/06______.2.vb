@@ -146,8 +146,8 @@ Partial Public Class _06_異動者一覧
                     ' A later master row overwrites an earlier one with the same code. With no
                     ' ORDER BY, which of CHR00 and the list-kind set wins is up to the row order
                     ' the database returns.
-                    If wckamoku(iCnt, 0) = DispString(dtTable1.Rows(iCnt2).Item("CodeI"), 1, 0) Then
-                        wckamoku(iCnt, 1) = DispString(dtTable1.Rows(iCnt2).Item("DataS"), 1, 0)
+                    If wckamoku(iCnt, 0) = DispString(dtTable1.Rows(iCnt2).Item("CodeI")) Then
+                        wckamoku(iCnt, 1) = DispString(dtTable1.Rows(iCnt2).Item("DataS"))
                     End If
                 Next
             Next
@@ -282,7 +282,7 @@ Partial Public Class _06_異動者一覧
         dtTable1 = DB.GetDataTable(MySql & SQLWhere & SqlOrder)
         ' No matching change records shows A015 and returns 0.
         If dtTable1.Rows.Count < 1 Then
-            ShowInformationBox(Me, gMsgBox("", "A015", 0))
+            ShowInformationBox(Me, gMsgBox("", "A015"))
             Get_PrintData = 0
             dtTable1.Dispose()
             Exit Function
@@ -297,7 +297,7 @@ Partial Public Class _06_異動者一覧
 
         For iCnt = 0 To dtTable1.Rows.Count - 1
 
-            sKojin_Now = DispString(dtTable1.Rows(iCnt).Item("個人番号"), 1, 0)
+            sKojin_Now = DispString(dtTable1.Rows(iCnt).Item("個人番号"))
 
             ' Rejected rows do not update sKojin_Old and never start a voter entry.
             If CheckVoteStatus(DispNumber(dtTable1.Rows(iCnt).Item("照合"))) = True Then
@@ -318,39 +318,39 @@ Partial Public Class _06_異動者一覧
 
                     sbarcode = ""
 
-                    iBangou(0) = DispString(dtTable1.Rows(iCnt).Item("投票区コード"), 1, 0)
-                    iBangou(1) = DispString(dtTable1.Rows(iCnt).Item("簿冊番号"), 1, 0)
-                    iBangou(2) = DispString(dtTable1.Rows(iCnt).Item("頁番号"), 1, 0)
-                    iBangou(3) = DispString(dtTable1.Rows(iCnt).Item("行番号"), 1, 0)
-                    iBangou(4) = DispString(dtTable1.Rows(iCnt).Item("性別"), 1, 0)
+                    iBangou(0) = DispString(dtTable1.Rows(iCnt).Item("投票区コード"))
+                    iBangou(1) = DispString(dtTable1.Rows(iCnt).Item("簿冊番号"))
+                    iBangou(2) = DispString(dtTable1.Rows(iCnt).Item("頁番号"))
+                    iBangou(3) = DispString(dtTable1.Rows(iCnt).Item("行番号"))
+                    iBangou(4) = DispString(dtTable1.Rows(iCnt).Item("性別"))
 
                     ' A stored barcode is used only when B_cd.sonota is set and the value is
                     ' non-empty. Otherwise one is built from roll position and sex.
-                    If B_cd.sonota = True And DispString(dtTable1.Rows(iCnt).Item("バーコード"), 1, 0) <> "" Then
-                        sbarcode = DispString(dtTable1.Rows(iCnt).Item("バーコード"), 1, 0)
+                    If B_cd.sonota = True And DispString(dtTable1.Rows(iCnt).Item("バーコード")) <> "" Then
+                        sbarcode = DispString(dtTable1.Rows(iCnt).Item("バーコード"))
                     Else
                         sbarcode = MakeBarCode(iBangou, True)
                     End If
 
                     PrintData(iRec).名簿番号 = MakeBarCode(iBangou, False)
-                    PrintData(iRec).個人番号 = DispString(dtTable1.Rows(iCnt).Item("個人番号"), 1, 0)      '個人番号
+                    PrintData(iRec).個人番号 = DispString(dtTable1.Rows(iCnt).Item("個人番号"))      '個人番号
                     PrintData(iRec).バーコード = sbarcode
-                    PrintData(iRec).氏名カナ = DispString(dtTable1.Rows(iCnt).Item("カナ氏名"), 1, 0)
-                    PrintData(iRec).氏名漢字 = DispString(dtTable1.Rows(iCnt).Item("漢字氏名"), 1, 0)
+                    PrintData(iRec).氏名カナ = DispString(dtTable1.Rows(iCnt).Item("カナ氏名"))
+                    PrintData(iRec).氏名漢字 = DispString(dtTable1.Rows(iCnt).Item("漢字氏名"))
                     PrintData(iRec).生年月日 = DispNumber(dtTable1.Rows(iCnt).Item("生年月日"))
-                    PrintData(iRec).性別 = DispString(dtTable1.Rows(iCnt).Item("性別"), 1, 0)
-                    PrintData(iRec).現住所１ = DispString(dtTable1.Rows(iCnt).Item("現住所１"), 1, 0)
-                    PrintData(iRec).現住所２ = DispString(dtTable1.Rows(iCnt).Item("現住所２"), 1, 0)
-                    PrintData(iRec).異動先住所１ = DispString(dtTable1.Rows(iCnt).Item("異動先住所１"), 1, 0)
-                    PrintData(iRec).異動先住所２ = DispString(dtTable1.Rows(iCnt).Item("異動先住所２"), 1, 0)
+                    PrintData(iRec).性別 = DispString(dtTable1.Rows(iCnt).Item("性別"))
+                    PrintData(iRec).現住所１ = DispString(dtTable1.Rows(iCnt).Item("現住所１"))
+                    PrintData(iRec).現住所２ = DispString(dtTable1.Rows(iCnt).Item("現住所２"))
+                    PrintData(iRec).異動先住所１ = DispString(dtTable1.Rows(iCnt).Item("異動先住所１"))
+                    PrintData(iRec).異動先住所２ = DispString(dtTable1.Rows(iCnt).Item("異動先住所２"))
 
                     ' データ判別して　選択バーコード出力
                     If chk20.CheckState = CheckState.Checked Or _
                         chk21.CheckState = CheckState.Checked Or _
                         chk22.CheckState = CheckState.Checked Then
-                        PrintData(iRec).異動先郵便番号 = DispString(dtTable1.Rows(iCnt).Item("郵便番号"), 1, 0)
+                        PrintData(iRec).異動先郵便番号 = DispString(dtTable1.Rows(iCnt).Item("郵便番号"))
                     Else
-                        PrintData(iRec).異動先郵便番号 = DispString(dtTable1.Rows(iCnt).Item("異動先郵便番号"), 1, 0)
+                        PrintData(iRec).異動先郵便番号 = DispString(dtTable1.Rows(iCnt).Item("異動先郵便番号"))
                     End If
 
 
@@ -373,13 +373,13 @@ Partial Public Class _06_異動者一覧
                     PrintData(iRec).投票日 = DispDate(dtTable1.Rows(iCnt).Item("署名簿記入日") _
                                                               , False)    '投票日
 
-                    PrintData(iRec).投票区コード = DispString(dtTable1.Rows(iCnt).Item("投票区コード"), 1, 0)
+                    PrintData(iRec).投票区コード = DispString(dtTable1.Rows(iCnt).Item("投票区コード"))
 
                     ' With 照合 = '0' already in the join, a non-empty value here means a signature
                     ' row was joined. Otherwise 投票区分 and 署名番号 stay unset.
-                    If DispString(dtTable1.Rows(iCnt).Item("照合"), 1, 0) = "0" Then
+                    If DispString(dtTable1.Rows(iCnt).Item("照合")) = "0" Then
                         PrintData(iRec).投票区分 = "有効"
-                        PrintData(iRec).署名番号 = DispString(dtTable1.Rows(iCnt).Item("署名簿冊番号"), 1, 0) & "-" & DispString(dtTable1.Rows(iCnt).Item("署名行番号"), 1, 0)
+                        PrintData(iRec).署名番号 = DispString(dtTable1.Rows(iCnt).Item("署名簿冊番号")) & "-" & DispString(dtTable1.Rows(iCnt).Item("署名行番号"))
 
                     End If
 
@@ -396,7 +396,7 @@ Partial Public Class _06_異動者一覧
                           chk22.CheckState = CheckState.Unchecked Then
 
 
-                    sGenbaName = DispString(dtTable1.Rows(iCnt).Item("異動事由コード"), 1, 0)
+                    sGenbaName = DispString(dtTable1.Rows(iCnt).Item("異動事由コード"))
 
                     ' "異動事由コードに寝たきり宣言の証明時の修正を行う"
                     If sGenbaName = "42" Or _
@@ -427,7 +427,7 @@ Partial Public Class _06_異動者一覧
                 '【国民投票】
                 '国民投票用追加
                 '修正理由がセットされている場合は91を設定
-                If DispString(dtTable1.Rows(iCnt).Item("修正理由"), 1, 0) = "4" Then
+                If DispString(dtTable1.Rows(iCnt).Item("修正理由")) = "4" Then
                     PrintData(iRec - 1).異動事由コード(12) = "91"
                     PrintData(iRec - 1).異動日(12) = AppGlobal.Format.ToGG(PrintData(iRec - 1).修正日, "yyyyMMdd")
 
@@ -439,7 +439,7 @@ Partial Public Class _06_異動者一覧
 
         ' データが１件もない場合
         If iRec < 1 Then
-            ShowInformationBox(Me, gMsgBox("", "A015", 0))
+            ShowInformationBox(Me, gMsgBox("", "A015"))
             Get_PrintData = 0
             dtTable1.Dispose()
             Exit Function

@@ -545,8 +545,8 @@ Module Module1
 
     End Function
     Public Function DispString(ByVal CD As Object, _
-                     ByRef KATA As Byte, _
-                     ByRef Leg As Short) As String
+                     Optional ByRef KATA As Byte = 1, _
+                     Optional ByRef Leg As Short = 0) As String
         Dim i As Short
         Dim Buff As String
 
@@ -695,7 +695,7 @@ Module Module1
 
     End Sub
 
-    Public Function gMsgBox(ByVal strMsg As String, ByVal strErrNo As String, ByRef intErrAns As Short) As String
+    Public Function gMsgBox(ByVal strMsg As String, ByVal strErrNo As String, Optional ByRef intErrAns As Short = 0) As String
 
         Dim intType As Short
         Dim strMsgTmp As String

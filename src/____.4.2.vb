@@ -43,7 +43,7 @@ Partial Public Class 商会帳票
 
         wWork = ""
         For i = 0 To RS.Rows.Count() - 1
-            SAISHIN = DispString(RS.Rows(i).Item("個人番号"), 1, 0)
+            SAISHIN = DispString(RS.Rows(i).Item("個人番号"))
             ' Relies on ORDER BY 個人番号, so later rows for the same person are skipped and only the
             ' first row's memo is used.
             If SAISHIN <> wWork Then
@@ -53,11 +53,11 @@ Partial Public Class 商会帳票
                 m_Mukou(j).名簿簿冊 = DispNumber(RS.Rows(i).Item("簿冊番号"))
                 m_Mukou(j).名簿頁 = DispNumber(RS.Rows(i).Item("頁番号"))
                 m_Mukou(j).名簿行 = DispNumber(RS.Rows(i).Item("行番号"))
-                m_Mukou(j).氏名漢字 = DispString(RS.Rows(i).Item("漢字氏名"), 1, 0)
+                m_Mukou(j).氏名漢字 = DispString(RS.Rows(i).Item("漢字氏名"))
 
                 ' The memo holds entries separated by "↓", each as "簿冊,行,状態". For example
                 ' "12,5,A↓13,7,B" gives two report rows for the same person, with 簿冊番号 12 and 13.
-                memo = Split(DispString(RS.Rows(i).Item("メモ"), 1, 0), "↓")
+                memo = Split(DispString(RS.Rows(i).Item("メモ")), "↓")
                 memoit = Split(memo(0), ",")
                 ' The fields are taken only when there are at least three of them. Otherwise the
                 ' row keeps only the register fields. CInt raises an error if either of the first
@@ -76,7 +76,7 @@ Partial Public Class 商会帳票
                         m_Mukou(j).名簿簿冊 = DispNumber(RS.Rows(i).Item("簿冊番号"))
                         m_Mukou(j).名簿頁 = DispNumber(RS.Rows(i).Item("頁番号"))
                         m_Mukou(j).名簿行 = DispNumber(RS.Rows(i).Item("行番号"))
-                        m_Mukou(j).氏名漢字 = DispString(RS.Rows(i).Item("漢字氏名"), 1, 0)
+                        m_Mukou(j).氏名漢字 = DispString(RS.Rows(i).Item("漢字氏名"))
                         memoit = Split(memo(k), ",")
                         If memoit.GetUpperBound(0) > 1 Then
                             m_Mukou(j).簿冊番号 = CInt(memoit(0))
@@ -227,7 +227,7 @@ Partial Public Class 商会帳票
 
         Dim wWork As String = ""
         For i = 0 To RS.Rows.Count() - 1
-            SAISHIN = DispString(RS.Rows(i).Item("個人番号"), 1, 0)
+            SAISHIN = DispString(RS.Rows(i).Item("個人番号"))
             ' A new entry starts only when 個人番号 differs from the previous row. With this sort
             ' order, rows of one person merge only when they are adjacent.
             If SAISHIN <> wWork Then
@@ -237,13 +237,13 @@ Partial Public Class 商会帳票
                 m_Mukou(j).簿冊番号 = DispNumber(RS.Rows(i).Item("簿冊番号"))
                 m_Mukou(j).頁番号 = DispNumber(RS.Rows(i).Item("頁番号"))
                 m_Mukou(j).行番号 = DispNumber(RS.Rows(i).Item("行番号"))
-                m_Mukou(j).氏名漢字 = DispString(RS.Rows(i).Item("漢字氏名"), 1, 0)
+                m_Mukou(j).氏名漢字 = DispString(RS.Rows(i).Item("漢字氏名"))
                 If _opt_day_0.Checked = True Then
-                    m_Mukou(j).受領日 = DispString(RS.Rows(i).Item("署名簿受付日"), 1, 0)
+                    m_Mukou(j).受領日 = DispString(RS.Rows(i).Item("署名簿受付日"))
                 ElseIf _opt_day_1.Checked = True Then
-                    m_Mukou(j).受領日 = DispString(RS.Rows(i).Item("署名簿記入日"), 1, 0)
+                    m_Mukou(j).受領日 = DispString(RS.Rows(i).Item("署名簿記入日"))
                 End If
-                m_Mukou(j).照合状態 = DispString(RS.Rows(i).Item("照合"), 1, 0)
+                m_Mukou(j).照合状態 = DispString(RS.Rows(i).Item("照合"))
                 j = j + 1
             End If
         Next
