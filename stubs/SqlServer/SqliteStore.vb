@@ -101,6 +101,7 @@ Friend Class SqliteStore
             AlterColumn(Unbracket(alter.Groups(1).Value), Unbracket(alter.Groups(2).Value), alter.Groups(2).Value & " " & alter.Groups(3).Value)
             Return result
         End If
+        sql = ThroughView(sql)
         Dim stmt As sqlite3_stmt = Nothing
         Check(raw.sqlite3_prepare_v2(mDb, sql, stmt))
         Try
@@ -286,6 +287,37 @@ Friend Class SqliteStore
         Dim number As Integer = numbers.Where(Function(p) message.Contains(p.Key)).Select(Function(p) p.Value).FirstOrDefault()
         Throw New StoreException(If(number = 0, 50000, number), message)
     End Sub
+
+
+    Private Shared ReadOnly mWriteTarget As New Regex("^\s*(INSERT\s+INTO|UPDATE|DELETE\s+FROM)\s+(\[[^\]]+\]|[^\s(\[]+)(.*)$", RegexOptions.IgnoreCase Or RegexOptions.Singleline)
+    Private Shared ReadOnly mSimpleView As New Regex("^CREATE\s+VIEW\s+\S+\s+AS\s+SELECT\s+\*\s+FROM\s+(\[[^\]]+\]|\S+)\s+WHERE\s+(.+?)\s*$", RegexOptions.IgnoreCase Or RegexOptions.Singleline)
+    ' INSERT/UPDATE/DELETE on a view "SELECT * FROM t WHERE c" goes to t (UPDATE/DELETE only rows matching c)
+    Private Function ThroughView(sql As String) As String
+        Dim m As Match = mWriteTarget.Match(sql)
+        If Not m.Success Then Return sql
+        Dim stmt As sqlite3_stmt = Nothing
+        If raw.sqlite3_prepare_v2(mDb, "SELECT sql FROM sqlite_master WHERE type = 'view' AND name = ?1 COLLATE NOCASE", stmt) <> raw.SQLITE_OK Then Return sql
+        Dim viewSql As String = Nothing
+        Try
+            raw.sqlite3_bind_text(stmt, 1, Unbracket(m.Groups(2).Value))
+            If raw.sqlite3_step(stmt) = raw.SQLITE_ROW Then viewSql = raw.sqlite3_column_text(stmt, 0).utf8_to_string()
+        Finally
+            raw.sqlite3_finalize(stmt)
+        End Try
+        If viewSql Is Nothing Then Return sql
+        Dim v As Match = mSimpleView.Match(viewSql)
+        If Not v.Success Then Return sql
+        Dim verb As String = m.Groups(1).Value.ToUpperInvariant()
+        Dim rest As String = m.Groups(3).Value
+        If verb.StartsWith("INSERT") Then Return "INSERT INTO " & v.Groups(1).Value & rest
+        Dim w As Match = Regex.Match(rest, "^(.*?)\bWHERE\b(.*)$", RegexOptions.IgnoreCase Or RegexOptions.Singleline)
+        If w.Success Then
+            rest = w.Groups(1).Value & " WHERE (" & v.Groups(2).Value & ") AND (" & w.Groups(2).Value.TrimEnd().TrimEnd(";"c) & ")"
+        Else
+            rest = rest.TrimEnd().TrimEnd(";"c) & " WHERE (" & v.Groups(2).Value & ")"
+        End If
+        Return If(verb = "UPDATE", "UPDATE ", "DELETE FROM ") & v.Groups(1).Value & rest
+    End Function
 
     Friend Sub Dispose() Implements IDisposable.Dispose
         raw.sqlite3_close_v2(mDb)

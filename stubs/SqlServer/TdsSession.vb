@@ -281,6 +281,7 @@ Friend Class TdsSession
 
     ''' <summary>ERROR token (severity 16)</summary>
     Private Sub ErrorToken(number As Integer, message As String)
+        If Trace Then Console.Error.WriteLine("!!! ERROR " & number & ": " & message)
         Dim server As Byte() = Text("SqlServer")
         Dim body As Byte() = Encoding.Unicode.GetBytes(message)
         W.Write(CByte(&HAA))
