@@ -6,6 +6,9 @@ set -e
 cd "$(dirname "$0")"
 dotnet build src/ValroVio.vbproj -nologo -v q
 dotnet build stubs/SqlServer/SqlServer.vbproj -nologo -v q
+dotnet build stubs/Access/Access.vbproj -nologo -v q
+# an .mdb that the program opens (to print a report) reaches the Access stand-in through this xdg-open
+export PATH="$PWD/stubs/Access/path:$PATH"
 BIN=$PWD/src/bin/Debug/net48
 DATA=${VALROVIO_DATA:-$HOME/ValroVioData}
 mkdir -p "$DATA"

@@ -41,6 +41,11 @@ Public Class Background
     Private mFlashColor2 As Color
     Private mIsExit As Boolean = False
     Private mLblUser As Label
+    ''' <summary>
+    ''' 施設一覧に渡す色の参照(施設一覧は参照元の画面とユーザーの権限で削除・CSV取込・出力を表示する)
+    ''' </summary>
+    Private mBtnColorRef As New ControlBasisButton()
+    Private mTxtColorRef As New ControlBasisTextbox()
 
     Public Sub New()
         MyBase.New()
@@ -62,6 +67,7 @@ Public Class Background
             New MenuEntry("情報修正", FormIndex.修正_投票情報, "投票情報修正", Function() New 情報修正_投票情報修正(Long.MinValue, String.Empty, Date.MinValue)), _
             New MenuEntry("マスタ登録", FormIndex.登録_管轄区, "管轄区設定", Function() New マスタ登録_管轄区()), _
             New MenuEntry("マスタ登録", FormIndex.登録_多目的, "マスタ登録", Function() New マスタ登録_多目的()), _
+            New MenuEntry("マスタ登録", FormIndex.登録_施設, "施設登録", Function() New 施設一覧(施設一覧.TargetKind.ALL, mBtnColorRef, mTxtColorRef)), _
             New MenuEntry("ホスト連携", FormIndex.連携_名簿取込, "名簿データ取込", Function() New ホスト連携_名簿データ取込()), _
             New MenuEntry("ホスト連携", FormIndex.連携_ホスト転送, "ホスト転送", Function() New ホスト連携_ホスト転送()), _
             New MenuEntry("ホスト連携", FormIndex.連携_当日取込, "当日用合算処理", Function() New 上流連携_当日用合算処理()), _
@@ -78,6 +84,8 @@ Public Class Background
         }
 
         createMenu()
+        mTxtColorRef.Visible = False
+        Me.Controls.Add(mTxtColorRef)
     End Sub
 
 #Region "メニュー"

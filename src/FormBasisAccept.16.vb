@@ -159,7 +159,7 @@ Partial Public Class FormBasisAccept
             'ジャーナル画面が破棄されていない場合
             If mFormJournal.IsDisposed = False Then
                 'ジャーナル画面を閉じる
-                mFormJournal.Close()
+                mFormJournal.Dispose()
             End If
         End If
         mFormJournal = Nothing

@@ -81,9 +81,9 @@ Partial Public Class FormBasisAccept
 
         '   ジャーナル画面クローズ
         If mFormJournal IsNot Nothing Then
-            ' The journal may already have been disposed on its own, and Close is skipped then.
+            ' The journal may already have been disposed on its own, and Dispose is skipped then.
             If Not mFormJournal.IsDisposed Then
-                mFormJournal.Close()
+                mFormJournal.Dispose()
             End If
         End If
         mFormJournal = Nothing
@@ -120,6 +120,7 @@ Partial Public Class FormBasisAccept
         mVoterPeriod = Nothing
         mVoterPeriodKind = Nothing
 
+        MyBase.OnFormClosed(e)
     End Sub
 
     '   キーダウンイベント(Override)

@@ -859,8 +859,7 @@ Public Class FormBasisAcceptBase
             errCatch = getMasterDataCodeItemString("投票事由マスタ", "c_key", "c_data", "c_key", Mst投票事由コード, strSql)
         End If
         If errCatch Is Nothing Then
-            ' Drops entries with blank text. The result is Nothing, not an empty array, when
-            ' no entry remains, so users of this list must check for Nothing.
+            ' Drops entries with blank text. The result is an empty array when no entry remains.
             Mst投票事由コード = regMasterCodeItem(Mst投票事由コード)
         End If
         If errCatch Is Nothing Then
@@ -1209,10 +1208,10 @@ Public Class FormBasisAcceptBase
 
     ''' <summary>
     ''' Keeps the original order and the same item objects, and skips items whose text is blank
-    ''' after trimming. Returns Nothing when no item remains, including for an empty input.
+    ''' after trimming. Returns an empty array when no item remains, including for an empty input.
     ''' </summary>
     Private Function regMasterCodeItem(ByVal MasterCodeItem() As CodeItemString) As CodeItemString()
-        Dim itmResultItem() As CodeItemString = Nothing
+        Dim itmResultItem(-1) As CodeItemString
         Dim intResultCount As Integer = 0
 
         Dim intCount As Integer

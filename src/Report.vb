@@ -217,7 +217,13 @@ Err:
         Try
             ' Process.Start returns Nothing when no new process is started; the resulting error is
             ' caught and ExecProc returns False.
-            Cprocess = Process.Start(pApp)
+            ' Mono (6.8) opens no document by its file type: it finds xdg-open but never runs it. There the
+            ' document goes to xdg-open by name, as Mono means to do.
+            If Type.GetType("Mono.Runtime") Is Nothing Then
+                Cprocess = Process.Start(pApp)
+            Else
+                Cprocess = Process.Start("xdg-open", """" & pApp & """")
+            End If
             Cprocess.WaitForExit()
 
             Cprocess.Close()

@@ -1,6 +1,7 @@
 ' Stand-in for the Visual Basic 6 compatibility library (Microsoft.VisualBasic.Compatibility.VB6),
 ' which is not available here. Only the members the program calls are given; they hand on to the
-' framework's Strings.Format and the Windows Forms list controls.
+' framework's Strings.Format (with its JapaneseCalendar for VB6's era formats) and the Windows Forms list controls.
+Imports System.Globalization
 Imports System.Runtime.CompilerServices
 
 Namespace Global.Microsoft.VisualBasic.Compatibility.VB6
@@ -14,6 +15,16 @@ Namespace Global.Microsoft.VisualBasic.Compatibility.VB6
         ''' コントロールごとの ItemData（項目番号 → 値）。コントロールが破棄されると一緒に消えます。
         ''' </summary>
         Private ReadOnly mItemData As New ConditionalWeakTable(Of Control, Dictionary(Of Integer, Integer))
+
+        ''' <summary>
+        ''' 和暦（元号と元号の年）
+        ''' </summary>
+        Private ReadOnly mJapaneseCalendar As New JapaneseCalendar()
+
+        ''' <summary>
+        ''' 元号の頭文字（明治・大正・昭和・平成・令和の順）
+        ''' </summary>
+        Private ReadOnly ERA_INITIALS As String() = {"M", "T", "S", "H", "R"}
 
         ''' <summary>
         ''' VB6 の Format 関数と同じ書式で値を文字列にします。
@@ -31,7 +42,7 @@ Namespace Global.Microsoft.VisualBasic.Compatibility.VB6
                 End If
             End If
             If TypeOf value Is Date Then
-                Return Strings.Format(value, ToDateFormat(Style))
+                Return Strings.Format(value, ToDateFormat(Style, CDate(value)))
             End If
             Return Strings.Format(value, Style)
         End Function
@@ -41,8 +52,9 @@ Namespace Global.Microsoft.VisualBasic.Compatibility.VB6
         ''' </summary>
         ''' <remarks>
         ''' VB6 では h は 24 時間制の時、n は分、m は h の直後または s の直前なら分、それ以外は月です。
+        ''' 和暦の g は元号の頭文字（M・T・S・H・R）、gg は元号の１文字目、ggg は元号、e は元号の年（ee は２桁）です。
         ''' </remarks>
-        Private Function ToDateFormat(ByVal style As String) As String
+        Private Function ToDateFormat(ByVal style As String, ByVal value As Date) As String
             Dim result As New System.Text.StringBuilder()
             Dim afterHour As Boolean = False
             Dim i As Integer = 0
@@ -70,12 +82,31 @@ Namespace Global.Microsoft.VisualBasic.Compatibility.VB6
                     Case "y"c, "d"c, "s"c
                         result.Append(token.ToLowerInvariant())
                         afterHour = False
+                    Case "g"c
+                        result.Append("'" & EraName(value, n) & "'")
+                        afterHour = False
+                    Case "e"c
+                        result.Append("'" & mJapaneseCalendar.GetYear(value).ToString(New String("0"c, Math.Min(n, 2))) & "'")
+                        afterHour = False
                     Case Else
                         result.Append(token)
                 End Select
                 i += n
             Loop
             Return result.ToString()
+        End Function
+
+        ''' <summary>
+        ''' 和暦の元号（n = 1: 頭文字、2: １文字目、3 以上: 元号）
+        ''' </summary>
+        Private Function EraName(ByVal value As Date, ByVal n As Integer) As String
+            Dim era As Integer = mJapaneseCalendar.GetEra(value)
+            If n = 1 AndAlso era <= ERA_INITIALS.Length Then
+                Return ERA_INITIALS(era - 1)
+            End If
+            Dim format As DateTimeFormatInfo = New CultureInfo("ja-JP").DateTimeFormat
+            format.Calendar = mJapaneseCalendar
+            Return If(n = 2, format.GetAbbreviatedEraName(era), format.GetEraName(era))
         End Function
 
         ''' <summary>
