@@ -4,6 +4,9 @@
 # Without a display it starts Xvfb :77 with the twm window manager.
 set -e
 cd "$(dirname "$0")"
+if ! command -v mono >/dev/null || ! command -v Xvfb >/dev/null || ! command -v twm >/dev/null; then
+    apt-get update -qq && DEBIAN_FRONTEND=noninteractive apt-get install -y -qq mono-complete xvfb twm fonts-noto-cjk >/dev/null
+fi
 dotnet build src/ValroVio.vbproj -nologo -v q
 dotnet build stubs/SqlServer/SqlServer.vbproj -nologo -v q
 dotnet build stubs/Access/Access.vbproj -nologo -v q
