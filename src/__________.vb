@@ -27,6 +27,8 @@ Public Class サーバー管理_初期化
 
     Private Sub Form_Shown(ByVal sender As System.Object, _
                                      ByVal e As System.EventArgs) Handles Me.Shown
+        ' Mono raises Shown again when Visible is set back to True below; the password is asked once
+        RemoveHandler Me.Shown, AddressOf Form_Shown
 
         '表示しない
         Me.Visible = False

@@ -62,7 +62,7 @@ Public Class 上流連携_当日用合算処理
 
         'ＭＤＢフォルダー初期値設定
         txtＭＤＢフォルダー.Text = "C:\"
-        If System.IO.Directory.Exists(txtＭＤＢフォルダー.Text) Then ＭＤＢファイル表示(txtＭＤＢフォルダー.Text)
+        ＭＤＢファイル表示(If(System.IO.Directory.Exists(txtＭＤＢフォルダー.Text), txtＭＤＢフォルダー.Text, ""))
 
         lbl状態1.Text = ""
         lbl状態2.Text = ""
