@@ -1,11 +1,12 @@
 #!/bin/bash
 # Starts ValroVio under Mono: the SQL Server stand-in on 127.0.0.1:14330 (its data in
 # $VALROVIO_DATA, default ~/ValroVioData, made from Schema/ValroVio.sql when new), then ValroVio.exe.
-# Without a display it starts Xvfb :77 with the twm window manager.
+# Without a display it starts Xvfb :77 with the openbox window manager. fonts.conf maps the program's
+# Windows fonts to the IPA fonts.
 set -e
 cd "$(dirname "$0")"
-if ! command -v mono >/dev/null || ! command -v Xvfb >/dev/null || ! command -v twm >/dev/null; then
-    apt-get update -qq && DEBIAN_FRONTEND=noninteractive apt-get install -y -qq mono-complete xvfb twm fonts-noto-cjk >/dev/null
+if ! command -v mono >/dev/null || ! command -v Xvfb >/dev/null || ! command -v openbox >/dev/null || ! fc-list | grep -q IPAPGothic; then
+    apt-get update -qq && DEBIAN_FRONTEND=noninteractive apt-get install -y -qq mono-complete xvfb openbox fonts-ipafont >/dev/null
 fi
 dotnet build src/ValroVio.vbproj -nologo -v q
 dotnet build stubs/SqlServer/SqlServer.vbproj -nologo -v q
@@ -23,7 +24,8 @@ if [ -z "$DISPLAY" ]; then
     Xvfb :77 -screen 0 1280x1024x24 >/dev/null 2>&1 &
     export DISPLAY=:77
     sleep 1
-    twm >/dev/null 2>&1 &
+    openbox >/dev/null 2>&1 &
 fi
+export FONTCONFIG_FILE=$PWD/fonts.conf
 cd "$BIN"
 MONO_IOMAP=all mono ValroVio.exe "$@"
