@@ -101,10 +101,6 @@ Public Class AcceptSelectList
             'システム前処理中で、Acceptからの使用で、家族ボタンを使って入ってきたコードでなければ ... 属性一覧ボタンを使用する
             Dim isPrintButtonUseEnable As Boolean = AppGlobal.System.SystemBefore And Me.isOwnerAccept
             If isPrintButtonUseEnable Then isPrintButtonUseEnable = Not Me.mIsFamilyCode
-            If isPrintButtonUseEnable Then
-                '未実装のため、機能を使用不可にする
-                isPrintButtonUseEnable = False
-            End If
             Return isPrintButtonUseEnable
         End Get
     End Property
@@ -165,8 +161,10 @@ Public Class AcceptSelectList
             Return
         End If
 
-        Dim zokusei As String = DirectCast(Me.DgvVoter.CurrentRow.Cells("COL選挙人属性").Value, String)
-        Dim tsuki As Date = AppGlobal.Format.ParseDate(DirectCast(Me.DgvVoter.CurrentRow.Cells("COL執行日").Value, String))
+        ' 属性(名称)と執行日は一覧に列が無いので、インデックス列の指す検索結果の行から取る
+        Dim dtrVoter As DataRow = Me.mDataRows(Me.GetInteger(Me.DgvVoter.CurrentRow.Cells("COLインデックス").Value))
+        Dim zokusei As String = Me.GetString(dtrVoter("選挙人属性T"))
+        Dim tsuki As Date = Me.GetDate(dtrVoter("執行日"))
         FormSelector.Show_06_異動者一覧(zokusei, tsuki, Me)
     End Sub
 

@@ -55,6 +55,7 @@ Public Class 帳票_Basis
     End Sub
 
     Protected Overrides Sub OnFormClosed(ByVal e As System.Windows.Forms.FormClosedEventArgs)
+        MyBase.OnFormClosed(e)
         ' Disposing releases the image's resources. Clearing the property then stops the form from
         ' holding on to a disposed image.
         If Me.BackgroundImage IsNot Nothing Then

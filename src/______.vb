@@ -21,6 +21,9 @@ Public Class 帳票メニュー
         Dim strSQL As String
         Dim DT As DataTable = Nothing
 
+        ' 選挙情報取得（Activated が来ない表示でも期間を探せるように）
+        SenkyoInf = AppGlobal.Election.GetElectionDataArray()
+
         'ボタンを配置
         SetBtnLocation()
 

@@ -244,7 +244,8 @@ Public Class 返送データ作成
                 wSql &= " AND FORMAT(tj.投票日, 'YYYYMMDD') >= " & GetSqlStringValue(wDateFrom.ToString("yyyyMMdd"))
                 wSql &= " AND FORMAT(tj.投票日, 'YYYYMMDD') <= " & GetSqlStringValue(wDateTo.ToString("yyyyMMdd"))
         End Select
-        If Not cmbGoki.SelectedValue.Equals(GOKI_ALL_CODE) Then
+        ' 受付場所情報が無ければ号機の一覧は空のまま(ALL と同じ)
+        If cmbGoki.SelectedValue IsNot Nothing AndAlso Not cmbGoki.SelectedValue.Equals(GOKI_ALL_CODE) Then
             wSql &= " AND tj.投票場所 = " & GetSqlStringValue(CStr(cmbGoki.SelectedValue))
         End If
         Select Case AppGlobal.DB.Kind
