@@ -74,7 +74,8 @@ Public Class 帳票メニュー
         End If
 
         '投票状況画面を呼ぶ
-        If sender.Equals(cmdPrt01) = True Then    '投票状況
+        ' 執行日が無い(選べない)ときは開かない
+        If sender.Equals(cmdPrt01) = True AndAlso cb_sday.SelectedIndex >= 0 Then    '投票状況
             投票状況.p_S_kaisi = S_kaisi
             投票状況.p_sDayVal = DateInf(cb_sday.SelectedIndex)
             投票状況.ShowDialog()
