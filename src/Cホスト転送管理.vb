@@ -18,7 +18,7 @@ Public Class Cホスト転送管理
         Public 転送ファイル As String
         ''' <summary>1:CSV 2:固定長</summary>
         Public ファイル形式 As String
-        ''' <summary>1:JIS 2:Shift_JIS 3:UTF-16 4:UTF-8</summary>
+        ''' <summary>1:Shift_JIS 2:UTF-16 3:UTF-16（Big Endian） 4:UTF-8</summary>
         Public 文字コード As String
         ''' <summary>1:BOMあり 2:BOMなし</summary>
         Public BOM有無 As String

@@ -267,10 +267,10 @@ Partial Public Class ホスト連携_ホスト転送
          With Me.lst選挙人台帳
             If .SelectedIndex >= 0 Then
                Dim strString As String = .SelectedItem.ToString
-               Me.Item(col.項目名, intRowIndex) = strString
+               転送項目一覧データ(col.項目名, intRowIndex) = strString
                ' Items from the register list carry no election number, so any previous one is
                ' cleared.
-               Me.Item(col.選挙番号, intRowIndex) = ""
+               転送項目一覧データ(col.選挙番号, intRowIndex) = ""
                異動事由項目設定(strString, intRowIndex)
             End If
          End With
@@ -292,10 +292,10 @@ Partial Public Class ホスト連携_ホスト転送
          Dim intRowIndex As Integer = .CurrentCell.RowIndex
          With Me.lst投票台帳
             If .SelectedIndex >= 0 Then
-               Me.Item(col.項目名, intRowIndex) = .SelectedItem.ToString
+               転送項目一覧データ(col.項目名, intRowIndex) = .SelectedItem.ToString
                ' Takes the first two characters of the election text, or fewer if the text is
                ' shorter.
-               Me.Item(col.選挙番号, intRowIndex) = Strings.Left(Me.cmb選挙.Text, 2)
+               転送項目一覧データ(col.選挙番号, intRowIndex) = Strings.Left(Me.cmb選挙.Text, 2)
             End If
          End With
       End With
@@ -323,15 +323,15 @@ Partial Public Class ホスト連携_ホスト転送
                ' The line-break choice fills the current row and the next one, and it overwrites
                ' whatever the next row held.
                If str変換区分 = mstr変換区分_改行 Then
-                  Me.Item(col.変換区分, .CurrentCell.RowIndex) = "&H"
-                  Me.Item(col.項目名, .CurrentCell.RowIndex) = "13"
+                  転送項目一覧データ(col.変換区分, .CurrentCell.RowIndex) = "&H"
+                  転送項目一覧データ(col.項目名, .CurrentCell.RowIndex) = "13"
                   ' When the current row is the last one, a row is added first so the next index
                   ' exists.
                   If dgv転送項目.RowCount = .CurrentCell.RowIndex + 1 Then 一覧行追加()
-                  Me.Item(col.変換区分, .CurrentCell.RowIndex + 1) = "&H"
-                  Me.Item(col.項目名, .CurrentCell.RowIndex + 1) = "10"
+                  転送項目一覧データ(col.変換区分, .CurrentCell.RowIndex + 1) = "&H"
+                  転送項目一覧データ(col.項目名, .CurrentCell.RowIndex + 1) = "10"
                Else
-                  Me.Item(col.変換区分, .CurrentCell.RowIndex) = str変換区分
+                  転送項目一覧データ(col.変換区分, .CurrentCell.RowIndex) = str変換区分
                End If
             End With
          End If
@@ -403,7 +403,12 @@ Partial Public Class ホスト連携_ホスト転送
       Dim strText As String = Me.txt出力ファイル.Text.Trim
       If strText <> "" Then
          Try
-            System.Diagnostics.Process.Start(strText)
+            ' Mono opens no document by its file type (as in Report.ExecProc): there it goes to xdg-open by name.
+            If Type.GetType("Mono.Runtime") Is Nothing Then
+               System.Diagnostics.Process.Start(strText)
+            Else
+               System.Diagnostics.Process.Start("xdg-open", """" & strText & """")
+            End If
          Catch ex As Exception
             ShowErrorBox(AppGlobal.User, "転送ファイルの表示でエラーが発生しました。", ex)
          End Try

@@ -573,6 +573,8 @@ Partial Public Class ホスト連携_ホスト転送
 				End If
 			End With
 		End If
+		' The current cell may already be in edit mode (EditOnEnter); its editor shows the loaded value.
+		If Me.dgv転送項目.IsCurrentCellInEditMode Then Me.dgv転送項目.RefreshEdit()
 		Return blnReturn
 	End Function
 

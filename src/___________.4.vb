@@ -623,11 +623,10 @@ Partial Public Class ホスト連携_ホスト転送
     Private Sub 異動事由項目設定(ByVal str転送項目 As String, ByVal intRow As Integer)
         For i As Integer = 0 To mobj異動事由.Length - 1     '異動事由項目の設定
             With mobj異動事由(i)
-                ' Only the first reason with a matching name marks the row and sets its code. With
-                ' no match the row is left unchanged.
+                ' Only the first reason with a matching name marks the row (in the hidden 項目ID column);
+                ' the item name just chosen stays. With no match the row is left unchanged.
                 If .str異動事由名 = str転送項目 Then
-                    Me.Item(COL_0, intRow).Value = CHECKED
-                    Me.Item(COL_4, intRow).Value = .str異動事由コード
+                    dgv転送項目(col.項目ID, intRow).Value = True
                     Exit For
                 End If
             End With

@@ -651,7 +651,12 @@ Public Class 上流連携_当日用合算処理
 
         Try
             'ログファイル
-            System.Diagnostics.Process.Start(strパス_ログ)
+            ' Mono opens no document by its file type (as in Report.ExecProc): there it goes to xdg-open by name.
+            If Type.GetType("Mono.Runtime") Is Nothing Then
+                System.Diagnostics.Process.Start(strパス_ログ)
+            Else
+                System.Diagnostics.Process.Start("xdg-open", """" & strパス_ログ & """")
+            End If
         Catch objException As Exception
             ShowErrorBox( _
             AppGlobal.User, _
