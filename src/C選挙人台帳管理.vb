@@ -86,9 +86,6 @@ Public Class C選挙人台帳管理
         Public 投票情報Index最大 As Integer
     End Structure
 
-    ''' <summary>最新の異動を無効にする異動事由コード（Cホスト項目設定管理.最新異動事由削除）</summary>
-    Private Const 最新異動事由削除 As String = "DELETE"
-
     ''' <summary>選挙人台帳の列と登録データの項目（列名, 項目名, 日付(yyyyMMdd の数値)か）。異動日・異動届出日は選挙人異動情報に登録する。</summary>
     Private Shared ReadOnly 台帳列 As String()() = { _
         New String() {"バーコード", "バーコード", ""}, _
@@ -249,7 +246,6 @@ Public Class C選挙人台帳管理
 
     ''' <summary>
     ''' 異動事由ごとに選挙人異動情報を登録（同じ種別・事由は置き換え）します。
-    ''' 異動事由コードが最新異動事由削除の場合は、その種別の最新（異動日が最後）の異動を削除します。
     ''' </summary>
     Private Sub 異動情報登録(ByVal st台帳 As st選挙人台帳, ByVal lng個人番号 As Long, ByVal str名簿区分 As String, ByVal dat執行日 As Date)
         Dim strKey As String = " WHERE 個人番号 = ? AND 名簿区分 = ? AND 執行日 = ? AND 異動事由種別 = ?"
@@ -257,21 +253,12 @@ Public Class C選挙人台帳管理
         If st台帳.異動情報 Is Nothing Then Exit Sub
         For Each st異動 As st異動情報 In st台帳.異動情報
             If st異動.異動事由コード = "" Then Continue For
-            If st異動.異動事由コード = 最新異動事由削除 Then
-                mstr実行SQL = "SELECT MAX(異動日) FROM 選挙人異動情報" & strKey
-                Dim obj異動日 As Object = mobjAdoDB.ExecuteScalar(mstr実行SQL, lng個人番号, str名簿区分, dat執行日, CInt(st異動.異動事由種別))
-                If Not IsDBNull(obj異動日) Then
-                    mstr実行SQL = "DELETE FROM 選挙人異動情報" & strKey & " AND 異動日 = ?"
-                    mobjAdoDB.ExecuteNonQuery(mstr実行SQL, lng個人番号, str名簿区分, dat執行日, CInt(st異動.異動事由種別), obj異動日)
-                End If
-            Else
-                mstr実行SQL = "DELETE FROM 選挙人異動情報" & strKey & " AND 異動事由コード = ?"
-                mobjAdoDB.ExecuteNonQuery(mstr実行SQL, lng個人番号, str名簿区分, dat執行日, CInt(st異動.異動事由種別), CInt(st異動.異動事由コード))
-                mstr実行SQL = "INSERT INTO 選挙人異動情報 (個人番号, 名簿区分, 執行日, 異動事由種別, 異動事由コード, 異動届出日, 異動日, 異動処理日, UpdateTime, UpdateUser)" & _
-                              " VALUES (?, ?, ?, ?, ?, ?, ?, ?, ?, ?)"
-                mobjAdoDB.ExecuteNonQuery(mstr実行SQL, lng個人番号, str名簿区分, dat執行日, CInt(st異動.異動事由種別), CInt(st異動.異動事由コード), _
-                                          異動日付値(st台帳.異動届出日), 異動日付値(st台帳.異動日), Today, Now, AppGlobal.User.UserID)
-            End If
+            mstr実行SQL = "DELETE FROM 選挙人異動情報" & strKey & " AND 異動事由コード = ?"
+            mobjAdoDB.ExecuteNonQuery(mstr実行SQL, lng個人番号, str名簿区分, dat執行日, CInt(st異動.異動事由種別), CInt(st異動.異動事由コード))
+            mstr実行SQL = "INSERT INTO 選挙人異動情報 (個人番号, 名簿区分, 執行日, 異動事由種別, 異動事由コード, 異動届出日, 異動日, 異動処理日, UpdateTime, UpdateUser)" & _
+                          " VALUES (?, ?, ?, ?, ?, ?, ?, ?, ?, ?)"
+            mobjAdoDB.ExecuteNonQuery(mstr実行SQL, lng個人番号, str名簿区分, dat執行日, CInt(st異動.異動事由種別), CInt(st異動.異動事由コード), _
+                                      異動日付値(st台帳.異動届出日), 異動日付値(st台帳.異動日), Today, Now, AppGlobal.User.UserID)
         Next
     End Sub
 

@@ -64,9 +64,6 @@ Partial Class ホスト連携_データ取込Basis
         Me.chkカナ氏名変換 = New System.Windows.Forms.CheckBox
         Me.txt取込結果 = New System.Windows.Forms.TextBox
         Me.cmdログ表示 = New ValroVio.ControlBasisButton
-        Me.lbl最新異動無効化 = New System.Windows.Forms.Label
-        Me.txt最新異動無効化 = New ValroVio.ControlBasisTextbox
-        Me.chk異動更新ログ = New System.Windows.Forms.CheckBox
         Me.lbl処理件数 = New System.Windows.Forms.Label
         Me.pgb処理 = New System.Windows.Forms.ProgressBar
         Me.cmd設定更新 = New ValroVio.ControlBasisButton
@@ -402,37 +399,12 @@ Partial Class ホスト連携_データ取込Basis
         '
         'tab異動設定
         '
-        Me.tab異動設定.Controls.Add(Me.lbl最新異動無効化)
-        Me.tab異動設定.Controls.Add(Me.txt最新異動無効化)
-        Me.tab異動設定.Controls.Add(Me.chk異動更新ログ)
         Me.tab異動設定.Location = New System.Drawing.Point(4, 22)
         Me.tab異動設定.Name = "tab異動設定"
         Me.tab異動設定.Size = New System.Drawing.Size(994, 594)
         Me.tab異動設定.TabIndex = 4
         Me.tab異動設定.Text = "異動設定"
         Me.tab異動設定.UseVisualStyleBackColor = True
-        '
-        'lbl最新異動無効化
-        '
-        Me.lbl最新異動無効化.AutoSize = True
-        Me.lbl最新異動無効化.Location = New System.Drawing.Point(20, 24)
-        Me.lbl最新異動無効化.Name = "lbl最新異動無効化"
-        Me.lbl最新異動無効化.Text = "最新の異動を無効にする異動事由（位置,値）"
-        '
-        'txt最新異動無効化
-        '
-        Me.txt最新異動無効化.Location = New System.Drawing.Point(300, 20)
-        Me.txt最新異動無効化.Name = "txt最新異動無効化"
-        Me.txt最新異動無効化.Size = New System.Drawing.Size(160, 19)
-        Me.txt最新異動無効化.TabIndex = 0
-        '
-        'chk異動更新ログ
-        '
-        Me.chk異動更新ログ.AutoSize = True
-        Me.chk異動更新ログ.Location = New System.Drawing.Point(20, 60)
-        Me.chk異動更新ログ.Name = "chk異動更新ログ"
-        Me.chk異動更新ログ.TabIndex = 1
-        Me.chk異動更新ログ.Text = "異動データの更新結果を取込ログに出力する"
         '
         'lbl処理件数
         '
@@ -551,9 +523,6 @@ Partial Class ホスト連携_データ取込Basis
     Friend WithEvents chkカナ氏名変換 As System.Windows.Forms.CheckBox
     Friend WithEvents txt取込結果 As System.Windows.Forms.TextBox
     Friend WithEvents cmdログ表示 As ValroVio.ControlBasisButton
-    Friend WithEvents lbl最新異動無効化 As System.Windows.Forms.Label
-    Friend WithEvents txt最新異動無効化 As ValroVio.ControlBasisTextbox
-    Friend WithEvents chk異動更新ログ As System.Windows.Forms.CheckBox
     Friend WithEvents lbl処理件数 As System.Windows.Forms.Label
     Friend WithEvents pgb処理 As System.Windows.Forms.ProgressBar
     Friend WithEvents cmd設定更新 As ValroVio.ControlBasisButton

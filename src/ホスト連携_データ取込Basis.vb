@@ -6,7 +6,7 @@ Imports System.IO
 ''' <remarks>
 ''' ホストから受け取ったファイル（ＣＳＶまたは固定長）を、取込レイアウトに従って１行ずつ識別・変換し
 ''' （Cホスト項目設定管理）、選挙人台帳に登録する（C選挙人台帳管理）。結果は取込ログに出力する
-''' （Cホストデータ取り込みログ）。名簿データ取込（新規）と異動データ取込（異動）がこれを継承する。
+''' （Cホストデータ取り込みログ）。名簿データ取込（新規）がこれを継承する（帳票_Basis が名前を挙げる異動データ取込は型だけ）。
 ''' 取込レイアウトはテーブル「ホスト取込設定情報」（レイアウト番号, 項目コード, 設定値：設定１項目１行）と
 ''' 「ホスト取込項目情報」（レイアウト番号, 項目コード＝行番号, 先頭, 取込項目コード, 項目名, 幅, 属性,
 ''' 個別属性, 型, 該当値, 必須, 代替, 結合, 結合区切り）に保存する。
@@ -127,7 +127,12 @@ Partial Public Class ホスト連携_データ取込Basis
 
     Private Sub cmdログ表示_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdログ表示.Click
         If File.Exists(mstr取込ログ) Then
-            Process.Start(mstr取込ログ)
+            ' Mono は文書を種類で開かない（Report.ExecProc と同じ）: xdg-open に名前で渡す
+            If Type.GetType("Mono.Runtime") Is Nothing Then
+                Process.Start(mstr取込ログ)
+            Else
+                Process.Start("xdg-open", """" & mstr取込ログ & """")
+            End If
         End If
     End Sub
 
@@ -269,7 +274,7 @@ Partial Public Class ホスト連携_データ取込Basis
     End Sub
 
     ''' <summary>
-    ''' この画面（新規異動区分）の取込レイアウトをコンボに設定し、指定のレイアウトを表示します。
+    ''' 取込レイアウトをコンボに設定し、指定のレイアウトを表示します。
     ''' </summary>
     ''' <param name="int選択レイアウト番号">表示するレイアウト番号（-1 は先頭）</param>
     Private Sub レイアウトコンボ設定(ByVal int選択レイアウト番号 As Integer)
@@ -279,11 +284,8 @@ Partial Public Class ホスト連携_データ取込Basis
         mintレイアウト番号.Clear()
         tbl = mobjAdoDB.GetDataTable("SELECT レイアウト番号, 設定値 FROM ホスト取込設定情報 WHERE 項目コード = ? ORDER BY レイアウト番号", "レイアウト名")
         For Each row As DataRow In tbl.Rows
-            Dim intレイアウト番号 As Integer = CInt(row("レイアウト番号"))
-            If レイアウト設定読込(intレイアウト番号).Item("新規異動区分") = CInt(mint新規異動区分).ToString Then
-                mintレイアウト番号.Add(intレイアウト番号)
-                objアイテム.アイテム追加(CDB.NullToSpace(row("設定値")).ToString, intレイアウト番号, False)
-            End If
+            mintレイアウト番号.Add(CInt(row("レイアウト番号")))
+            objアイテム.アイテム追加(CDB.NullToSpace(row("設定値")).ToString, CInt(row("レイアウト番号")), False)
         Next
         mintレイアウト番号.Add(0)
         objアイテム.アイテム追加("", 0, False)
@@ -309,15 +311,12 @@ Partial Public Class ホスト連携_データ取込Basis
         dic.Add("自治体住所削除", chk自治体住所削除)
         dic.Add("異動先住所", chk異動先住所)
         dic.Add("カナ氏名変換", chkカナ氏名変換)
-        dic.Add("最新異動無効化", txt最新異動無効化)
-        dic.Add("異動更新ログ", chk異動更新ログ)
         Return dic
     End Function
 
     ''' <summary>ホスト取込設定情報からレイアウトの設定（項目コード→設定値）を読み込みます。</summary>
     Private Function レイアウト設定読込(ByVal intレイアウト番号 As Integer) As Dictionary(Of String, String)
         Dim dic As New Dictionary(Of String, String)
-        dic.Add("新規異動区分", "")
         For Each row As DataRow In mobjAdoDB.GetDataTable("SELECT 項目コード, 設定値 FROM ホスト取込設定情報 WHERE レイアウト番号 = ?", intレイアウト番号).Rows
             dic(CDB.NullToSpace(row("項目コード")).ToString) = CDB.NullToSpace(row("設定値")).ToString
         Next
@@ -374,7 +373,6 @@ Partial Public Class ホスト連携_データ取込Basis
 
             strSql = "INSERT INTO ホスト取込設定情報 (レイアウト番号, 項目コード, 設定値) VALUES (?, ?, ?)"
             mobjAdoDB.ExecuteNonQuery(strSql, intレイアウト番号, "レイアウト名", txtレイアウト名.Text.Trim)
-            mobjAdoDB.ExecuteNonQuery(strSql, intレイアウト番号, "新規異動区分", CInt(mint新規異動区分).ToString)
             For Each kv As KeyValuePair(Of String, Control) In 設定項目()
                 Dim str値 As String
                 If TypeOf kv.Value Is CheckBox Then
@@ -531,12 +529,11 @@ Partial Public Class ホスト連携_データ取込Basis
             .オプション_カナ氏名変換 = chkカナ氏名変換.Checked
             .Is異動データ処理 = Is異動
             .Is強制登録処理 = chk強制登録.Checked
-            If Is異動 AndAlso txt最新異動無効化.Text.Trim <> "" Then
-                .オプション_最新異動無効化異動事由コード = txt最新異動無効化.Text.Split(","c)
-            End If
             .選挙情報取得(obj名簿.ExecuteDay, obj名簿.ListCode)
         End With
         objログ.ホストデータファイル = txt取込ファイル.Text
+        ' 取込ログはエラーログのフォルダに出力する（無ければ作る）
+        MessageDialogError.ReadyLogDirectory(AppGlobal.System.ErrorLogDirFullPath)
         objログ.Is論理エラーログ出力 = chk論理エラーログ.Checked
 
         If Not objファイル.Open(txt取込ファイル.Text, CType(cmb文字コード.SelectedIndex, Cテキストベース.EncodingEnum)) Then
@@ -563,7 +560,6 @@ Partial Public Class ホスト連携_データ取込Basis
                 End If
 
                 If bln識別 OrElse bln強制登録可 Then
-                    Dim bln登録 As Boolean = True
                     Try
                         mobjAdoDB.BeginTransaction()
                         If obj台帳.選挙人登録(obj項目設定.ＤＢ登録データ, str名簿区分, obj名簿.ExecuteDay, str執行日ID, str名簿登録日, Is異動) Then
@@ -574,13 +570,9 @@ Partial Public Class ホスト連携_データ取込Basis
                         mobjAdoDB.Commit()
                     Catch ex As Exception
                         mobjAdoDB.Rollback()
-                        bln登録 = False
                         int登録エラー += 1
                         objログ.登録エラーログ出力(int行番号, str項目, ex.Message, obj台帳.実行SQL)
                     End Try
-                    If Is異動 AndAlso chk異動更新ログ.Checked Then
-                        objログ.異動更新ログ出力(int行番号, bln登録, bln識別, obj台帳.実行SQL)
-                    End If
                 Else
                     int未登録 += 1
                 End If
