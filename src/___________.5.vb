@@ -306,7 +306,7 @@ Partial Public Class ホスト連携_ホスト転送
                     Dim str年号 As String
                     str年号 = ""
                     str出力 = AppGlobal.Format.ToJP(mdat抽出実行日, "gyyMMdd")
-                    ' Meiji to Heisei become a letter, and other eras keep their first character;
+                    ' Meiji to Reiwa become a letter, and other eras keep their first character;
                     ' the result replaces the first two characters of the ToJP value.
                     Select Case Strings.Left(str出力, 1)
                         Case Is = "明"
@@ -317,6 +317,8 @@ Partial Public Class ホスト連携_ホスト転送
                             str年号 = "S"
                         Case Is = "平"
                             str年号 = "H"
+                        Case Is = "令"
+                            str年号 = "R"
                         Case Else
                             str年号 = Strings.Left(str出力, 1)
                     End Select
@@ -325,7 +327,7 @@ Partial Public Class ホスト連携_ホスト転送
                     Dim str年号 As String
                     str年号 = ""
                     str出力 = AppGlobal.Format.ToJP(mdat抽出実行日, "gyyMMdd")
-                    ' Same as "DW", but the era becomes a digit from 1 to 4.
+                    ' Same as "DW", but the era becomes a digit from 1 to 5.
                     Select Case Strings.Left(str出力, 1)
                         Case Is = "明"
                             str年号 = "1"
@@ -335,6 +337,8 @@ Partial Public Class ホスト連携_ホスト転送
                             str年号 = "3"
                         Case Is = "平"
                             str年号 = "4"
+                        Case Is = "令"
+                            str年号 = "5"
                         Case Else
                             str年号 = Strings.Left(str出力, 1)
                     End Select

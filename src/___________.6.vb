@@ -157,7 +157,7 @@ Partial Public Class ホスト連携_ホスト転送
                     strフィールド値 = Microsoft.VisualBasic.Compatibility.VB6.Support.Format(Microsoft.VisualBasic.Left(strフィールド値, 4) & "/" & Mid(strフィールド値, 5, 2) & "/" & Microsoft.VisualBasic.Right(strフィールド値, 2), "geemmdd")
                 End If
             ' Same era form as "W", then the leading era letter becomes a digit (M→1, T→2, S→3,
-            ' H→4) and the next six characters are kept, so "S640107" becomes "3640107". Any other
+            ' H→4, R→5) and the next six characters are kept, so "S640107" becomes "3640107". Any other
             ' leading character is left as is.
             Case "w"
                 If Len(Trim(strフィールド値)) = 8 Then
@@ -170,6 +170,8 @@ Partial Public Class ホスト連携_ホスト転送
                         strフィールド値 = "3" & Mid(strフィールド値, 2, 6)
                     ElseIf Microsoft.VisualBasic.Left(strフィールド値, 1) = "H" Then
                         strフィールド値 = "4" & Mid(strフィールド値, 2, 6)
+                    ElseIf Microsoft.VisualBasic.Left(strフィールド値, 1) = "R" Then
+                        strフィールド値 = "5" & Mid(strフィールド値, 2, 6)
                     End If
                 End If
         End Select
