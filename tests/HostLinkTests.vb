@@ -7,7 +7,7 @@ Imports System.Windows.Forms
 ''' (ホスト連携_名簿データ取込 over the engine Cホスト項目設定管理) and the day's merge of the polling places' .mdb files
 ''' (上流連携_当日用合算処理), driven through their screens on the election of 2031/07/20 and voters 9001, 9002.
 ''' </summary>
-<Collection("database")>
+<Collection("host database")>
 Public Class HostLinkTests
     Implements IDisposable
 

@@ -1,5 +1,7 @@
 Imports System.IO
 
+<Assembly: CollectionBehavior(DisableTestParallelization:=True)>
+
 ''' <summary>
 ''' Starts the SQL Server stand-in (stubs/SqlServer) on a temporary database made from the program's
 ''' schema, on the port that the tests' ConnectSql names, and connects AppGlobal.DB to it.
@@ -40,5 +42,12 @@ End Class
 
 <CollectionDefinition("database")>
 Public Class DatabaseCollection
+    Implements ICollectionFixture(Of SqlServerFixture)
+End Class
+
+' Host linkage tests replace masters and day data, so they get a database of their own; the
+' collections' stand-ins share one port, so collections run one after another.
+<CollectionDefinition("host database")>
+Public Class HostDatabaseCollection
     Implements ICollectionFixture(Of SqlServerFixture)
 End Class
