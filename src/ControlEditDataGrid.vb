@@ -27,6 +27,20 @@ Public Class ControlEditDataGrid
         RaiseEvent Editing(Me, EventArgs.Empty)
     End Sub
 
+    Protected Overrides Sub OnHandleCreated(ByVal e As EventArgs)
+        MyBase.OnHandleCreated(e)
+        ' 文字の高さに満たない行・見出しには文字が描かれない(Mono)ため、高さを文字の高さに合わせる
+        Dim intRow As Integer = TextRenderer.MeasureText("Ag漢", If(Me.DefaultCellStyle.Font, Me.Font)).Height + 4
+        If Me.RowTemplate.Height < intRow Then
+            Me.RowTemplate.Height = intRow
+            For Each row As DataGridViewRow In Me.Rows
+                row.Height = intRow
+            Next
+        End If
+        Dim intHeader As Integer = TextRenderer.MeasureText("Ag漢", If(Me.ColumnHeadersDefaultCellStyle.Font, Me.Font)).Height + 6
+        If Me.ColumnHeadersHeight < intHeader Then Me.ColumnHeadersHeight = intHeader
+    End Sub
+
     Protected Overrides Sub OnCellBeginEdit(ByVal e As DataGridViewCellCancelEventArgs)
         MyBase.OnCellBeginEdit(e)
         If Not e.Cancel Then NotifyEditing()

@@ -635,10 +635,10 @@ Partial Public Class 施設一覧
             For Each r As DataRow In dtb.Rows
                 data = String.Empty
                 For c As Integer = 0 To dtb.Columns.Count - 1
-                    If Len(data) > 0 Then
-                        data = """" & data.ToString() & """" & ","
+                    If c > 0 Then
+                        data &= ","
                     End If
-                    data &= r(c).ToString()
+                    data &= """" & r(c).ToString().Replace("""", """""") & """"
                 Next
                 writer.WriteLine(data)
             Next

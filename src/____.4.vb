@@ -259,6 +259,7 @@ Partial Public Class 施設一覧
             ElseIf (wStr.Length <> 3 Or Regex.IsMatch(wStr, "[^0-9]+")) Then
                 Call ShowInformationBox(Me, "施設番号を正しく入力してください。")
                 HomeCodeTextbox.Select()
+                Return False
             End If
         End If
 

@@ -35,12 +35,19 @@ Public MustInherit Class マスタ登録_管轄区設定Basis
 
 #Region " 子画面ごとの設定 "
 
-    ''' <summary>項目名(Index の列挙名。先頭がコード、２番目が名称)</summary>
+    ''' <summary>項目名(Index の列挙名。先頭がコード)</summary>
     Protected MustOverride ReadOnly Property FieldNames() As String()
     ''' <summary>編集する一覧</summary>
     Protected MustOverride Property TargetData() As ArrayList
     ''' <summary>コードの桁数</summary>
     Protected MustOverride ReadOnly Property CodeLength() As Integer
+
+    ''' <summary>名称の項目の位置</summary>
+    Protected Overridable ReadOnly Property NameIndex() As Integer
+        Get
+            Return 1
+        End Get
+    End Property
 
     ''' <summary>開票区との関連を持つか</summary>
     Protected Overridable ReadOnly Property HasCountingLinks() As Boolean
@@ -131,13 +138,13 @@ Public MustInherit Class マスタ登録_管轄区設定Basis
         For Each row As DataGridViewRow In Me.DgvData.Rows
             If row.IsNewRow Then Continue For
             Dim strCode As String = GetString(row.Cells(0).Value).Trim
-            Dim strName As String = GetString(row.Cells(1).Value).Trim
+            Dim strName As String = GetString(row.Cells(Me.NameIndex).Value).Trim
             If String.IsNullOrEmpty(strCode) Then
                 InputError(row.Index, 0, "#を入力してください。")
                 Return False
             End If
             If String.IsNullOrEmpty(strName) Then
-                InputError(row.Index, 1, "#を入力してください。")
+                InputError(row.Index, Me.NameIndex, "#を入力してください。")
                 Return False
             End If
             strCode = strCode.PadLeft(Me.CodeLength, "0"c)
@@ -146,7 +153,7 @@ Public MustInherit Class マスタ登録_管轄区設定Basis
                 Return False
             End If
             If Me.IsUniqueName AndAlso nameList.Contains(strName) Then
-                InputError(row.Index, 1, "#には重複しない値を入力してください。")
+                InputError(row.Index, Me.NameIndex, "#には重複しない値を入力してください。")
                 Return False
             End If
             codes.Add(strCode)
@@ -260,6 +267,12 @@ Public Class マスタ登録_管轄区選挙区設定
     Protected Overrides ReadOnly Property CodeLength() As Integer
         Get
             Return Me.CodeLengthConstituency
+        End Get
+    End Property
+
+    Protected Overrides ReadOnly Property NameIndex() As Integer
+        Get
+            Return IndexConstituency.選挙区名
         End Get
     End Property
 
