@@ -1267,10 +1267,11 @@ Public Class Login
         Try
             dtt = DB.GetDataTable(strSql)
         Catch srv_excp
-            ' Only this exact server-not-found message text counts as an unreachable server. Any
+            ' Only the server-not-found message (SqlClient's Japanese text, or Mono's "Snix_Connect"
+            ' text for a connection that can't be opened) counts as an unreachable server. Any
             ' other error returns False, and startConnect goes on to the setting reads, which
             ' report it.
-            If srv_excp.Message.IndexOf("サーバーが見つからないかアクセスできません。") >= 0 Then
+            If srv_excp.Message.IndexOf("サーバーが見つからないかアクセスできません。") >= 0 OrElse srv_excp.Message.IndexOf("Snix_Connect") >= 0 Then
                 ' サーバーが見つからない場合
                 DummyRead = True
             End If
