@@ -69,6 +69,11 @@ Public Class Database
     Private mMdb() As DatabaseOperateJet
     ''' <summary>利用しているSQLのサーバーが、メインかサブか判定用</summary>
     Private mMainSub As Integer = DB_MAIN
+    ''' <summary>
+    ''' 最後に保存した設定ファイルの構成(保存した値をこの実行中にも読むため。Mono の
+    ''' ConfigurationManager.RefreshSection は読み直さない)
+    ''' </summary>
+    Private mSavedConfig As Configuration = Nothing
 
     Public Sub New()
         Dim UseAppConfig As Boolean = False
@@ -333,7 +338,7 @@ Public Class Database
         If (intIndex = DB_SUB) Then
             strKey = strKey & KEY_CONNECT_ADD_SUB
         End If
-        Dim sCon As ConnectionStringSettings = System.Configuration.ConfigurationManager.ConnectionStrings(strKey)
+        Dim sCon As ConnectionStringSettings = connectionString(strKey)
         If (sCon IsNot Nothing) Then
             Return New OleDbConnectionStringBuilder(sCon.ConnectionString)
         End If
@@ -357,7 +362,7 @@ Public Class Database
         If (intMainSub = 1) Then
             strKey = strKey & KEY_CONNECT_ADD_SUB
         End If
-        Dim sCon As ConnectionStringSettings = System.Configuration.ConfigurationManager.ConnectionStrings(strKey)
+        Dim sCon As ConnectionStringSettings = connectionString(strKey)
         If (sCon IsNot Nothing) Then
             Return New SqlConnectionStringBuilder(sCon.ConnectionString)
         End If
@@ -727,7 +732,7 @@ Public Class Database
     ''' <returns></returns>
     ''' <remarks></remarks>
     Public Function GetSettingDatabaseKind() As DatabaseKind
-        Dim strDbKind As String = System.Configuration.ConfigurationManager.AppSettings(Database.KEY_DB_KIND)
+        Dim strDbKind As String = appSetting(Database.KEY_DB_KIND)
 
         '設定されている場合
         If Not (strDbKind Is Nothing) Then
@@ -1093,7 +1098,7 @@ Public Class Database
     ''' <returns></returns>
     ''' <remarks></remarks>
     Public Function IsSetting() As Boolean
-        Dim strDbKind As String = System.Configuration.ConfigurationManager.AppSettings(Database.KEY_DB_KIND)
+        Dim strDbKind As String = appSetting(Database.KEY_DB_KIND)
 
         ' Only checks that the key holds text. An unknown value still returns True while
         ' GetSettingDatabaseKind returns None.
@@ -1178,9 +1183,10 @@ Public Class Database
         ' Only OpenExeConfiguration failures are wrapped in ExceptionCommon. An error while saving
         ' reaches the caller unchanged.
         config.Save(ConfigurationSaveMode.Modified)
-        ' RefreshSection drops the cached section, so the next ConfigurationManager read returns
-        ' the saved string. Without it the old value stays in effect for the rest of the process.
+        ' RefreshSection drops the cached section on .NET; Mono's does nothing, so the reads below
+        ' take the values from the configuration saved here (mSavedConfig) for the rest of the process.
         System.Configuration.ConfigurationManager.RefreshSection("connectionStrings")
+        mSavedConfig = config
     End Sub
 
 
@@ -1215,6 +1221,7 @@ Public Class Database
 
         config.Save(ConfigurationSaveMode.Modified)
         System.Configuration.ConfigurationManager.RefreshSection("connectionStrings")
+        mSavedConfig = config
     End Sub
 
     ''' <summary>
@@ -1257,6 +1264,7 @@ Public Class Database
         '保存
         config.Save(ConfigurationSaveMode.Modified)
         System.Configuration.ConfigurationManager.RefreshSection("appSettings")
+        mSavedConfig = config
 
 
     End Sub
@@ -1278,7 +1286,7 @@ Public Class Database
 
     Public Function GetSettingUseSubServer() As Boolean
         Dim ret As Boolean
-        Dim sRet As String = System.Configuration.ConfigurationManager.AppSettings(Database.KEY_USE_SUBSERVER)
+        Dim sRet As String = appSetting(Database.KEY_USE_SUBSERVER)
         ' The comparison is case-insensitive against "USE". A missing key reads as False.
         ret = (IIf(IsNothing(sRet), "", sRet).ToString.ToUpper = Database.VALUE_USE_SUBSERVER)
         Return ret
@@ -1286,7 +1294,7 @@ Public Class Database
 
     Public Function GetSettingSubConnectingShowing() As String
         Dim ret As String
-        Dim sRet As String = System.Configuration.ConfigurationManager.AppSettings(Database.KEY_SUB_CONNECTING_SHOWING)
+        Dim sRet As String = appSetting(Database.KEY_SUB_CONNECTING_SHOWING)
         ' A missing key gives an empty string, never Nothing.
         ret = IIf(IsNothing(sRet), "", sRet).ToString
         Return ret
@@ -1294,7 +1302,7 @@ Public Class Database
 
     Public Function GetSettingSwitchingSubPWD() As String
         Dim ret As String
-        Dim sRet As String = System.Configuration.ConfigurationManager.AppSettings(Database.KEY_SWITCHING_SUB_PWD)
+        Dim sRet As String = appSetting(Database.KEY_SWITCHING_SUB_PWD)
         ' A missing key gives an empty string, never Nothing.
         ret = IIf(IsNothing(sRet), "", sRet).ToString
         Return ret
@@ -1305,7 +1313,7 @@ Public Class Database
         Dim ret As String
         Dim idx As Integer
 
-        Dim sRet As String = System.Configuration.ConfigurationManager.AppSettings(Database.KEY_SWITCHING_SUB_PWD)
+        Dim sRet As String = appSetting(Database.KEY_SWITCHING_SUB_PWD)
         ret = ""
 
         ' The host is always taken from the main SQL connection string, even while connected to
@@ -1563,6 +1571,23 @@ Public Class Database
     End Function
 
     ''' <summary>
+    ''' appSettings の値(無い場合 Nothing)。保存後は保存した構成から読む
+    ''' </summary>
+    Private Function appSetting(ByVal strKey As String) As String
+        If mSavedConfig Is Nothing Then Return System.Configuration.ConfigurationManager.AppSettings(strKey)
+        Dim element As KeyValueConfigurationElement = mSavedConfig.AppSettings.Settings(strKey)
+        Return If(element Is Nothing, Nothing, element.Value)
+    End Function
+
+    ''' <summary>
+    ''' 接続文字列の設定(無い場合 Nothing)。保存後は保存した構成から読む
+    ''' </summary>
+    Private Function connectionString(ByVal strKey As String) As ConnectionStringSettings
+        If mSavedConfig Is Nothing Then Return System.Configuration.ConfigurationManager.ConnectionStrings(strKey)
+        Return mSavedConfig.ConnectionStrings.ConnectionStrings(strKey)
+    End Function
+
+    ''' <summary>
     ''' AppSettingsセクション用の値を保存する
     ''' </summary>
     ''' <param name="pKey"></param>
@@ -1586,6 +1611,7 @@ Public Class Database
 
         config.Save(ConfigurationSaveMode.Modified)
         System.Configuration.ConfigurationManager.RefreshSection("appSettings")
+        mSavedConfig = config
     End Sub
 
 End Class
