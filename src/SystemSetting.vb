@@ -46,7 +46,7 @@ Public Class SystemSetting
             New SettingStore.Item("CodeLenConstituency", ID_BASE, 13, GetType(Integer), 3), _
             New SettingStore.Item("CodeLenCounting", ID_BASE, 14, GetType(Integer), 3), _
             New SettingStore.Item("PlaceHomeCode1", "00", "07", Nothing, "c_ad", GetType(Integer), 2), _
-            New SettingStore.Item("PlaceHomeCode2", ID_BASE, 16, GetType(Integer), 4), _
+            New SettingStore.Item("PlaceHomeCode2", ID_BASE, 16, GetType(Integer), 3), _
             New SettingStore.Item("PlaceAddCodeTown", "00", "A5", Nothing, "c_ad", GetType(Integer), 5), _
             New SettingStore.Item("PlaceAddCodeNum1", ID_BASE, 18, GetType(Integer), 0), _
             New SettingStore.Item("PlaceAddCodeNum2", ID_BASE, 19, GetType(Integer), 0), _
