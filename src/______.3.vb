@@ -2006,7 +2006,7 @@ Public Class アカウントグループ設定
 
                 ' 必須パラメータが記入されているか
                 ' グループ名
-                If DGVGroup.Rows(rCnt).Cells("col_Group").Value Is Nothing Then
+                If GetString(DGVGroup.Rows(rCnt).Cells("col_Group").Value).Trim.Length < 1 Then
                     DGVGroup.Rows(rCnt).Cells("col_Group").Style.BackColor = Color.Red
                     checkFlg = False
                 ElseIf 20 < DGVGroup.Rows(rCnt).Cells("col_Group").Value.ToString.Length Then
