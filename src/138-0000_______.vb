@@ -625,6 +625,9 @@ Partial Public Class 情報修正_投票情報修正
                 rtnStr &= "='3'"
             Case SystemDataKind.土地改良区
                 rtnStr &= "='4'"
+            Case Else
+                ' Other kinds do not restrict the 名簿区分.
+                rtnStr &= " IS NOT NULL"
         End Select
         rtnStr &= ")"
         Return rtnStr

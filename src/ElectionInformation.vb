@@ -118,16 +118,16 @@ Public Class ElectionInformation
         End Get
     End Property
 
-    ''' <summary>名簿区分が１つだけならそのコード、それ以外は Nothing</summary>
+    ''' <summary>名簿区分が１つだけならそのコード、それ以外は空文字</summary>
     Public ReadOnly Property OnlyListKindCode() As String
         Get
-            Dim strResult As String = Nothing
+            Dim strResult As String = String.Empty
             For Each ele As ElectionData In mData
                 Dim strCode As String = CInt(ele.ListCode).ToString
-                If strResult Is Nothing Then
+                If strResult.Length = 0 Then
                     strResult = strCode
                 ElseIf strResult <> strCode Then
-                    Return Nothing
+                    Return String.Empty
                 End If
             Next
             Return strResult

@@ -383,7 +383,7 @@ Partial Public Class FormBasisAccept
         If Not aVoter Is Nothing Then
             '   ●●●2014(H26) 執行日ID導入に伴う画面属性対応●●● ↓↓↓
             If aBarcode.Trim.Length >= (DigitNumBarcode + 2 + 2 + 1) Then
-                If aBarcode.Substring(10, 2).Equals(GetInteger(aVoter("執行日ID")).ToString) Then
+                If aBarcode.Substring(10, 2).Equals(GetInteger(aVoter("執行日ID")).ToString(BARCODE_ELECTION_ID_FORMAT)) Then
                     IsAvailableBarcode = True
                 End If
                 '   ●●●2014(H26) 執行日ID導入に伴う画面属性対応●●● ↑↑↑

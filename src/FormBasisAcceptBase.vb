@@ -1528,7 +1528,7 @@ Public Class FormBasisAcceptBase
                                 strName = AppGlobal.Format.ToJP(NowDateTime, "gy.M.d", EraNameTextKind.UPPER)
                             Case LabelItem.投票方法
                                 If datVoteChk.Length > 0 Then
-                                    strName = (GetString(datVoter.Item("投票方法T"))).Trim
+                                    strName = (GetString(datVoteChk(0).Item("投票方法T"))).Trim
                                 End If
                             ' The person counter item always leaves the line empty here.
                             Case LabelItem.人数カウンタ

@@ -61,6 +61,7 @@ Public Class 帳票_Basis
             Me.BackgroundImage.Dispose()
             Me.BackgroundImage = Nothing
         End If
+        MyBase.OnFormClosed(e)
         ' Closing also disposes the form. The check skips the call when the form has already been
         ' disposed.
         If Not Me.IsDisposed Then
