@@ -322,7 +322,7 @@ Public Class サーバー管理_リストア
         ElseIf System.IO.Directory.Exists(strSelFile) Then
             str戻り = "リストアするファイルを指定してください。"
         Else
-            Dim i As Integer = strSelFile.LastIndexOf("\")
+            Dim i As Integer = strSelFile.LastIndexOfAny(New Char() {"\"c, "/"c})
 
             If i < 2 Then
                 str戻り = "リストアするファイルを指定してください。"
