@@ -16,6 +16,8 @@ mono stubs/SqlServer/bin/Debug/net48/SqlServer.exe --db "$DATA/ValroVio.sqlite" 
 SQLPID=$!
 trap 'kill $SQLPID 2>/dev/null' EXIT
 sleep 2
+# the program reads dates in the Japanese era as on a Japanese Windows: Mono takes the ja-JP culture from LANG
+export LANG=ja_JP.UTF-8
 if [ -z "$DISPLAY" ]; then
     Xvfb :77 -screen 0 1280x1024x24 >/dev/null 2>&1 &
     export DISPLAY=:77

@@ -55,13 +55,13 @@ Public Class 帳票_Basis
     End Sub
 
     Protected Overrides Sub OnFormClosed(ByVal e As System.Windows.Forms.FormClosedEventArgs)
+        MyBase.OnFormClosed(e)
         ' Disposing releases the image's resources. Clearing the property then stops the form from
         ' holding on to a disposed image.
         If Me.BackgroundImage IsNot Nothing Then
             Me.BackgroundImage.Dispose()
             Me.BackgroundImage = Nothing
         End If
-        MyBase.OnFormClosed(e)
         ' Closing also disposes the form. The check skips the call when the form has already been
         ' disposed.
         If Not Me.IsDisposed Then
