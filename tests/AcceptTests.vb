@@ -329,11 +329,16 @@ Public Class AcceptTests
         End Sub)
     End Sub
 
-    <Fact>
-    Public Sub F8_OpensTheVoteStatusOfTheDayAndTheScreenIsUsableAfterIt()
+    <Theory>
+    <InlineData(True)>
+    <InlineData(False)>
+    Public Sub F8_OpensTheVoteStatusOfTheDayAndTheScreenIsUsableAfterIt(shown As Boolean)
+        ' the member's day, or with none shown the day of the only election day
         OnScreen(Sub(frm)
-            frm.Number("001", "1", "1", "3")
-            Run(Sub() frm.Press(Keys.F1))
+            If shown Then
+                frm.Number("001", "1", "1", "3")
+                Run(Sub() frm.Press(Keys.F1))
+            End If
             Dim report As 投票状況 = Nothing
             Run(Sub() frm.Press(Keys.F8), Sub(f)
                                               report = DirectCast(f, 投票状況)
