@@ -44,6 +44,9 @@ Public Class AcceptTests
         Public Sub Click(share As Integer)
             SenkyokenKoSuu_Click(Controls("Lbl" & share.ToString("00")), EventArgs.Empty)
         End Sub
+        Public Sub AcceptDay(text As String)
+            TxtAcceptDay.Text = text
+        End Sub
         Public Function Share(n As Integer) As String
             Return Controls("Lbl" & n.ToString("00")).Text
         End Function
@@ -302,6 +305,21 @@ Public Class AcceptTests
             frm.Number("001", "1", "1", "1")
             Run(Sub() frm.Press(Keys.F1))
             Assert.Equal({"済", "2", "済"}, {frm.Share(1), frm.Share(2), frm.Share(3)})
+        End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub Accept_WithNoAcceptDayShowsTheProgramsErrorAndWritesNoVote()
+        OnScreen(Sub(frm)
+            frm.Number("001", "1", "1", "3")
+            Run(Sub() frm.Press(Keys.F1))
+            frm.AcceptDay("")
+            frm.Click(1)
+            Run(Sub() frm.Press(Keys.F5))
+            Assert.Contains("投票情報の更新中にエラーが発生しました。", Assert.Single(mMessages))
+            Assert.Empty(Votes(72000003))
+            Run(Sub() frm.Press(Keys.F1))
+            Assert.Equal("1", frm.Share(1))
         End Sub)
     End Sub
 

@@ -200,7 +200,7 @@ Friend Class SqliteStore
         ElseIf TypeOf value Is Double OrElse TypeOf value Is Single OrElse TypeOf value Is Decimal Then
             raw.sqlite3_bind_double(stmt, i, CDbl(value))
         ElseIf TypeOf value Is DateTime Then
-            raw.sqlite3_bind_text(stmt, i, CDate(value).ToString(DATE_FORMAT))
+            raw.sqlite3_bind_text(stmt, i, InDateRange(CDate(value)).ToString(DATE_FORMAT))
         ElseIf TypeOf value Is Byte() Then
             raw.sqlite3_bind_blob(stmt, i, CType(value, Byte()))
         Else
@@ -267,7 +267,7 @@ Friend Class SqliteStore
         ElseIf name.Contains("date") OrElse name.Contains("time") Then
             Dim d As DateTime? = ParseDate(ToText(v))
             If Not d.HasValue Then Throw New FormatException("Conversion failed when converting date and/or time from character string.")
-            Return If(name = "date", d.Value.Date, d.Value).ToString(DATE_FORMAT)
+            Return If(name = "date", d.Value.Date, If(name = "datetime", InDateRange(d.Value), d.Value)).ToString(DATE_FORMAT)
         End If
         Dim number As Double
         If Not Double.TryParse(ToText(v).Trim(), NumberStyles.Float, CultureInfo.InvariantCulture, number) Then
@@ -283,7 +283,7 @@ Friend Class SqliteStore
         If rc = raw.SQLITE_OK OrElse rc = raw.SQLITE_ROW OrElse rc = raw.SQLITE_DONE Then Exit Sub
         Dim message As String = raw.sqlite3_errmsg(mDb).utf8_to_string()
         Dim numbers As New Dictionary(Of String, Integer) From {{"syntax error", 102}, {"no such table", 208}, {"no such column", 207},
-            {"UNIQUE constraint", 2627}, {"NOT NULL constraint", 515}, {"already exists", 2714}, {"no such function", 195}, {"Conversion failed", 245}}
+            {"UNIQUE constraint", 2627}, {"NOT NULL constraint", 515}, {"already exists", 2714}, {"no such function", 195}, {"Conversion failed", 245}, {"out-of-range value", 242}}
         Dim number As Integer = numbers.Where(Function(p) message.Contains(p.Key)).Select(Function(p) p.Value).FirstOrDefault()
         Throw New StoreException(If(number = 0, 50000, number), message)
     End Sub

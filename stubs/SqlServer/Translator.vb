@@ -120,6 +120,12 @@ Friend Module Translator
         Return Nothing
     End Function
 
+    ''' <summary>A datetime holds 1753-01-01 … 9999-12-31: a value outside it is refused as SQL Server refuses it (error 242).</summary>
+    Friend Function InDateRange(d As DateTime) As DateTime
+        If d < New DateTime(1753, 1, 1) Then Throw New StoreException(242, "The conversion of a varchar data type to a datetime data type resulted in an out-of-range value.")
+        Return d
+    End Function
+
     ''' <summary>Replaces one column's definition in a CREATE TABLE statement (ALTER COLUMN).</summary>
     Friend Function ReplaceColumn(createSql As String, column As String, definition As String) As String
         Dim t As List(Of String) = Tokenize(createSql)
@@ -164,7 +170,7 @@ Friend Module Translator
             If s(0) = "'"c Then
                 ' date literals in the stored form
                 Dim d As DateTime? = If(s.Contains("/"), ParseDate(s.Substring(1, s.Length - 2)), Nothing)
-                If d.HasValue Then t(i) = "'" & d.Value.ToString(DATE_FORMAT) & "'"
+                If d.HasValue Then t(i) = "'" & InDateRange(d.Value).ToString(DATE_FORMAT) & "'"
             ElseIf s = "+" Then
                 ' a number on either side makes it numeric, as in SQL Server
                 If Not (Char.IsDigit(Tok(t, PrevSig(t, i)) & "x", 0) OrElse Char.IsDigit(Tok(t, n) & "x", 0)) AndAlso
