@@ -5,9 +5,11 @@
 # Windows fonts to the IPA fonts.
 set -e
 cd "$(dirname "$0")"
-if ! command -v mono >/dev/null || ! command -v Xvfb >/dev/null || ! command -v openbox >/dev/null || ! fc-list | grep -q IPAPGothic; then
-    apt-get update -qq && DEBIAN_FRONTEND=noninteractive apt-get install -y -qq mono-complete xvfb openbox fonts-ipafont >/dev/null
+if ! command -v mono >/dev/null || ! command -v Xvfb >/dev/null || ! command -v openbox >/dev/null || ! fc-list | grep -q IPAPGothic || [ ! -f /usr/share/i18n/locales/ja_JP ]; then
+    apt-get update -qq && DEBIAN_FRONTEND=noninteractive apt-get install -y -qq mono-complete xvfb openbox fonts-ipafont locales >/dev/null
 fi
+# the ja_JP.UTF-8 locale: without it Mono's Encoding.Default (the program's CSV files) is us-ascii
+locale -a | grep -qi '^ja_JP\.utf-\?8$' || localedef -i ja_JP -f UTF-8 ja_JP.UTF-8
 dotnet build src/ValroVio.vbproj -nologo -v q
 dotnet build stubs/SqlServer/SqlServer.vbproj -nologo -v q
 dotnet build stubs/Access/Access.vbproj -nologo -v q
