@@ -216,6 +216,19 @@ Partial Public Class _06_異動者一覧
 
         SQLWhere = " WHERE 選挙人台帳.執行日=" & GetSqlDayValue(p_sDayVal) & ""
 
+        ' 投票区の指定を抽出条件に反映する（空欄の端は指定なし）
+        Dim cmdList As System.Data.Common.DbCommand = DB.GetDataCommand()(0)
+        If SSTab2.SelectedIndex = 0 Then
+            If Trim(_i_tok_0.Text) <> "" Then
+                SQLWhere = SQLWhere & " AND 選挙人台帳.投票区コード >= " & SettingStore.addParameter(DB, cmdList, _i_tok_0.Text)
+            End If
+            If Trim(_i_tok_1.Text) <> "" Then
+                SQLWhere = SQLWhere & " AND 選挙人台帳.投票区コード <= " & SettingStore.addParameter(DB, cmdList, _i_tok_1.Text)
+            End If
+        ElseIf sTok_In <> "" Then
+            SQLWhere = SQLWhere & " AND 選挙人台帳.投票区コード IN (" & sTok_In & ")"
+        End If
+
         ' If neither date option is checked, no date range is applied at all.
         If _opt_day_0.Checked = True Then
             SQLWhere = SQLWhere & " AND (選挙人異動情報.異動日 >= " & AppGlobal.Format.ToGG(wStart, "yyyyMMdd")
@@ -279,7 +292,9 @@ Partial Public Class _06_異動者一覧
 
         SqlOrder = " ORDER BY 選挙人台帳.投票区コード,選挙人台帳.簿冊番号,選挙人台帳.頁番号,選挙人台帳.行番号;"
 
-        dtTable1 = DB.GetDataTable(MySql & SQLWhere & SqlOrder)
+        cmdList.CommandText = MySql & SQLWhere & SqlOrder
+        dtTable1 = DB.GetDataTable(cmdList)
+        cmdList.Dispose()
         ' No matching change records shows A015 and returns 0.
         If dtTable1.Rows.Count < 1 Then
             ShowInformationBox(Me, gMsgBox("", "A015"))
