@@ -218,9 +218,11 @@ Partial Public Class _06_異動者一覧
 			chk_jType_1.Enabled = True
 			
 			'20020729
-			_chk_opt_0.Enabled = True
-			_chk_opt_1.Enabled = True
-			_chk_opt_2.Enabled = True
+			If _chk_opt_3.CheckState <> System.Windows.Forms.CheckState.Checked Then
+				_chk_opt_0.Enabled = True
+				_chk_opt_1.Enabled = True
+				_chk_opt_2.Enabled = True
+			End If
 			
 			Frame2.Text = "異動日(修正日）"
 			_opt_day_0.Enabled = True
