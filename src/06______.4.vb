@@ -139,7 +139,7 @@ Partial Public Class _06_異動者一覧
 
         ' This holds the last index, one less than the count. For example, three matching
         ' elections give 2.
-        mSenCNT = CShort(SenkyoInf.GetUpperBound(0))
+        mSenCNT = CShort(i - 1)
 
 		' When no election falls on p_sDayVal, loading stops here. Bx_senkyo stays empty, the ward
 		' combos are not filled and p_Zok is never applied.
