@@ -177,10 +177,16 @@ Partial Public Class 情報修正_投票情報修正
         '' ''◆
         If AppGlobal.DB Is Nothing Then
             ShowErrorBox(AppGlobal.User, "データベース接続用クラスが準備されていません。")
+            UseWaitCursor = False
+            Cursor = Cursors.Default
+            Enabled = True
             Return False
         End If
         If Not AppGlobal.DB.IsCreated() Then
             ShowErrorBox(AppGlobal.User, "データベース接続が行われていません。")
+            UseWaitCursor = False
+            Cursor = Cursors.Default
+            Enabled = True
             Return False
         End If
 
@@ -390,7 +396,7 @@ Partial Public Class 情報修正_投票情報修正
 
             rtnFlag = showSearchData(Me.VoteInfo)
 
-            rtnFlag = showElectionData(Me.VoteInfo, False)
+            rtnFlag = rtnFlag And showElectionData(Me.VoteInfo, False)
 
             ' The lists are emptied first so they never mix records from an earlier search.
             numList執行日.Clear()
@@ -425,7 +431,7 @@ Partial Public Class 情報修正_投票情報修正
             Next
 
             ''同一選挙に複数投票した場合
-            If Trim(strElectionName).Count > 1 Then
+            If numList処理ID.Count > 1 Then
                 getElectionCopyCmb(strElectionName)
             Else
                 PnlCopy.Enabled = False
