@@ -117,6 +117,7 @@ Public Class AcceptAddDeputy
                 Catch ex As Exception
                     msgEx = New ExceptionDbSelect(ex.Message, ex)
                 Finally
+                    If datVoteJoinElection Is Nothing Then datVoteJoinElection = New DataTable()
                 End Try
 
 
@@ -135,16 +136,16 @@ Public Class AcceptAddDeputy
                         Dim n As Integer
                         ' A row is skipped when its first name matches an entry already in the
                         ' first list, or its second name matches the second list.
-                        For n = 0 To CmbNameDeputy1.Items.Count - 1
+                        For n = 0 To Math.Max(CmbNameDeputy1.Items.Count, CmbNameDeputy2.Items.Count) - 1
                             '代理補助者氏名１より重複は追加しない
-                            Dim nameDeputy As String = DirectCast(CmbNameDeputy1.Items(n), String)
-                            If nameDeputy.Equals(GetString(datVoteJoinElection.Rows(rowJ)("代理補助者氏名１"))) Then
+                            Dim nameDeputy As String = If(n < CmbNameDeputy1.Items.Count, DirectCast(CmbNameDeputy1.Items(n), String), Nothing)
+                            If nameDeputy IsNot Nothing AndAlso nameDeputy.Equals(GetString(datVoteJoinElection.Rows(rowJ)("代理補助者氏名１"))) Then
                                 isEntryE1 = False
                                 Exit For
                             End If
                             '代理補助者氏名２より重複は追加しない
-                            Dim nameDeputy2 As String = DirectCast(CmbNameDeputy2.Items(n), String)
-                            If nameDeputy2.Equals(GetString(datVoteJoinElection.Rows(rowJ)("代理補助者氏名２"))) Then
+                            Dim nameDeputy2 As String = If(n < CmbNameDeputy2.Items.Count, DirectCast(CmbNameDeputy2.Items(n), String), Nothing)
+                            If nameDeputy2 IsNot Nothing AndAlso nameDeputy2.Equals(GetString(datVoteJoinElection.Rows(rowJ)("代理補助者氏名２"))) Then
                                 isEntryE1 = False
                                 Exit For
                             End If
@@ -208,8 +209,11 @@ Public Class AcceptAddDeputy
             Catch ex As Exception
                 'エラーの場合、初期のまま
                 CmbDeputy.SelectedIndex = -1
-                TxtNameDeputy1.Text = String.Empty
-                TxtNameDeputy2.Text = String.Empty
+                CmbNameDeputy1.Items.Clear()
+                CmbNameDeputy2.Items.Clear()
+                CmbNameDeputy1.Text = String.Empty
+                CmbNameDeputy2.Text = String.Empty
+                ShowErrorBox(AppGlobal.User, "代理補助者氏名の取得中にエラーが発生しました。", New ExceptionDbSelect(ex.Message, ex), String.Empty)
             End Try
         End If
 
@@ -256,7 +260,7 @@ Public Class AcceptAddDeputy
             Dim deputyName2 As String = Nothing '代理補助者氏名2
 
             '代理事由を取得
-            deputyCode = CType(CmbDeputy.SelectedItem, CodeItemString).Code
+            If CmbDeputy.SelectedItem IsNot Nothing Then deputyCode = CType(CmbDeputy.SelectedItem, CodeItemString).Code
             ' A reason whose code is Nothing counts as no selection.
             If deputyCode Is Nothing Then
                 Me.ShowInformationBox(Me, "代理事由を選択してください。")
