@@ -725,11 +725,15 @@ Friend Class Cホスト項目設定管理
 
         オプション修正()
         ' There is one error entry per input field. Layout fields past the end of the input are
-        ' not processed for this record.
+        ' cleared and not processed for this record.
         ReDim str項目別エラー(str項目別データ.Length - 1)
 
         For ix項目 = 0 To m項目別設定情報.GetUpperBound(0)
-            If str項目別データ.GetUpperBound(0) < ix項目 Then Exit For
+            If str項目別データ.GetUpperBound(0) < ix項目 Then
+                m項目別設定情報(ix項目).str取込値 = ""
+                m項目別設定情報(ix項目).int詳細Index = -2
+                Continue For
+            End If
 
             With m項目別設定情報(ix項目)
                 .str取込値 = str項目別データ(ix項目).Trim
@@ -778,6 +782,7 @@ Friend Class Cホスト項目設定管理
                                         '項目の詳細（複数項目条件指定項目）は設定項目がOKかチェックする
                                         If Not 複数項目条件置き換え(.項目詳細(0), str項目別データ, ix項目, str処理中データ) Then
                                             .strエラー.bln該当値以外 = True
+                                            blnRet = False
                                             str項目別エラー(ix項目) = .strエラー
                                             For stri = 0 To .項目詳細(0).複数項目条件情報.Length - 1
                                                 If Not .項目詳細(0).複数項目条件情報(stri).int位置 = 0 Then
