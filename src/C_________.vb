@@ -102,6 +102,7 @@ Public Class Cファイルダイアログ
             'エラー処理
             strエラー情報 = ex.Message
         Finally
+            dlgSave.Dispose()
         End Try
 
     End Function
@@ -159,6 +160,9 @@ Public Class Cファイルダイアログ
                 ファイル選択 = True
             End If
         End With
+
+        'ファイル選択ダイアログ破棄
+        dlg.Dispose()
 
     End Function
 

@@ -227,6 +227,8 @@ Public Class サーバー管理_バックアップ
             End With
         Catch ex As Exception
             strエラー情報 = ex.Message
+        Finally
+            dlgファイル選択.Dispose()
         End Try
         Return objReturn
     End Function
