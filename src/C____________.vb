@@ -177,6 +177,8 @@ Public Class Cホストデータ取り込みログ
             End If
         End With
 
+        Dim blnログA結果 As Boolean = 登録エラーログ出力
+
         With mobjエラーログB
             '１件分を１行で書き出す    
             登録エラーログ出力 = .テキスト１行出力(strログデータA, True)
@@ -187,6 +189,10 @@ Public Class Cホストデータ取り込みログ
                 mstrエラー内容 = .エラー内容
             End If
         End With
+
+        If blnログA結果 = False Then
+            登録エラーログ出力 = False
+        End If
     End Function
 
     ''' <summary>
