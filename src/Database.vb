@@ -159,7 +159,7 @@ Public Class Database
     Public Sub CloseConnection(ByRef enmKind As DatabaseKind)
         Dim exError As MessageDialogErrorException = Nothing
         Try
-            Select Case mKind
+            Select Case enmKind
                 Case DatabaseKind.SqlServer
                     mSql.CloseConnection()
                 Case DatabaseKind.MdbJet
@@ -1480,8 +1480,8 @@ Public Class Database
 
         ' Each requested entry starts as an empty string and False, so tables that are not found
         ' keep those values.
-        ReDim strSchemaNames(strTableNames.Length)
-        ReDim bolHasTables(strTableNames.Length)
+        ReDim strSchemaNames(strTableNames.Length - 1)
+        ReDim bolHasTables(strTableNames.Length - 1)
 
         For idx As Integer = 0 To strTableNames.Length - 1
             strSchemaNames(idx) = String.Empty
@@ -1556,7 +1556,7 @@ Public Class Database
             '開いている場合のみ
 
             Try
-                Me.CloseConnection()
+                Me.CloseConnection(enmKind)
             Catch eX2 As MessageDialogErrorException
                 ' A failure while closing is kept only when nothing failed earlier, so the first
                 ' error is the one returned.
