@@ -93,10 +93,10 @@ Friend Class DatabaseOperateSql
             Dim strConnect As String
             strConnect = "ODBC;DRIVER=SQL Server;"
             If Not (String.IsNullOrEmpty(strServer)) Then
-                strConnect &= "SERVER=" & strServer & ";"
+                strConnect &= "SERVER=" & QuoteOdbcValue(strServer) & ";"
             End If
             If Not (String.IsNullOrEmpty(strDatabase)) Then
-                strConnect &= "DATABASE=" & strDatabase & ";"
+                strConnect &= "DATABASE=" & QuoteOdbcValue(strDatabase) & ";"
             End If
             ' With integrated security, UID and PWD are never written, even when the builder holds
             ' them.
@@ -104,15 +104,25 @@ Friend Class DatabaseOperateSql
                 strConnect &= "Trusted_Connection=Yes;"
             Else
                 If Not (String.IsNullOrEmpty(strUser)) Then
-                    strConnect &= "UID=" & strUser & ";"
+                    strConnect &= "UID=" & QuoteOdbcValue(strUser) & ";"
                 End If
                 If Not (String.IsNullOrEmpty(strPassword)) Then
-                    strConnect &= "PWD=" & strPassword & ";"
+                    strConnect &= "PWD=" & QuoteOdbcValue(strPassword) & ";"
                 End If
             End If
             strCat = "[" & strConnect & "]." & strCat
         End If
         Return strCat
+    End Function
+
+    ''' <summary>
+    ''' Encloses an ODBC connect string value in braces when it holds a separator or brace.
+    ''' </summary>
+    Private Shared Function QuoteOdbcValue(ByVal strValue As String) As String
+        If (strValue.IndexOfAny(New Char() {";"c, "{"c, "}"c, "]"c}) < 0) Then
+            Return strValue
+        End If
+        Return "{" & strValue.Replace("}", "}}") & "}"
     End Function
 
     ''' <summary>
