@@ -465,7 +465,7 @@ Public Enum MessageID As Short
     ACCEPTQUS期日前対象不在実施
     ACCEPTINF再発行不可 = 2150
     ACCEPTINF再発行不可処理日
-    ACCEPTQUS期日前再発行のみ = 2052
+    ACCEPTQUS期日前再発行のみ
     ACCEPTINF期日前再発行のみ
     ACCEPTQUS当日再発行のみ
     ACCEPTINF当日再発行のみ
