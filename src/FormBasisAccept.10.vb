@@ -261,6 +261,7 @@ Partial Public Class FormBasisAccept
                         ' Controls that are not input controls are treated as containers and
                         ' searched recursively, with their own Enabled and Visible checks applied.
                         hasAcceptInputControlValue = hasAcceptInputControlValue(ctlControl)
+                        If Not hasAcceptInputControlValue Then Exit Function
                     End If
                 End If
             Next
