@@ -192,6 +192,7 @@ Partial Public Class FormBasisAccept
 						intFieldWidth = intNowWidth
 					End If
 				Next
+				grfHere.Dispose()
 
 				' The extent is set to the widest measured item, so the scrollbar reaches the end
 				' of the longest line.
