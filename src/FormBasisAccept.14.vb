@@ -186,9 +186,8 @@ Partial Public Class FormBasisAccept
                         DgvElectionListRowData(5) = String.Empty
                         DgvElectionListRowData(6) = String.Empty
 
-                        ' If any vote field fails to convert, the state, 受付区分 and method fall back
-                        ' to NONE and empty. The gates below then see the voter as having no vote,
-                        ' and the columns already filled stay as they are.
+                        ' If any vote field fails to convert, the error is passed on to the outer
+                        ' handler, which shows it and returns False without adding this row.
                         Try
                             bytVoteState = CType(GetInteger(rowElection(0)("投票状態")), VoteStateKind)
                             strAcceptKind = GetString(rowElection(0)("受付区分"))
@@ -203,7 +202,7 @@ Partial Public Class FormBasisAccept
                                 Case VoteStateKind.返票
                                     ' A first character of "0" in 受付区分 skips the issue date for
                                     ' returned votes. An empty 受付区分 throws here and falls into the
-                                    ' Catch below, which resets the state to NONE.
+                                    ' Catch below, which passes the error on.
                                     If strAcceptKind(0) <> "0"c Then
                                         dteVoteDay = GetDate(rowElection(0)("不在交付日"))
                                     End If
@@ -262,6 +261,7 @@ Partial Public Class FormBasisAccept
                             bytVoteState = VoteStateKind.NONE
                             strAcceptKind = String.Empty
                             strVoteKind = String.Empty
+                            Throw
                         End Try
                     End If
 
