@@ -132,8 +132,9 @@ Partial Public Class FormBasisAccept
             '個人番号
             TxtPersonNumber.Text = GetLong(datVoter("生年月日")).ToString.PadLeft(AppGlobal.System.PlacePersonNumber - 1, "0"c)
 
-            ' The date field is filled only when neither SystemBefore is set nor the date check is
-            ' skipped, only for these screen indexes, and only if the field exists.
+            ' The date field is filled only when SystemBefore is not set and the date check is
+            ' skipped (Initialize locks the field then), only for these screen indexes, and only if
+            ' the field exists.
             If AppGlobal.System.SystemBefore = False And AppGlobal.System.AcceptDateNoCheck Then
                 If Me.Index = 200 Or Me.Index = 202 Or Me.Index = 203 Or Me.Index = 430 Or Me.Index = 420 Or Me.Index = 422 Or Me.Index = 423 Or Me.Index = 424 Or Me.Index = 421 Then
                     If TxtAcceptCheckDay IsNot Nothing Then
@@ -203,8 +204,8 @@ Partial Public Class FormBasisAccept
     ''' <param name="evtAction">操作が発生した際のイベントオブジェクト</param>
     Private Sub traceActionLog(ByRef strName As String, ByVal evtAction As System.EventArgs)
 
-        ' Passes True, so the input fields are included in the log as well.
-        traceActionLog(strName, evtAction, True)
+        ' Passes False, so the input fields are not included in the log.
+        traceActionLog(strName, evtAction, False)
 
     End Sub
 
