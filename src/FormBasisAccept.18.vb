@@ -593,10 +593,14 @@ Public Class 商会_Basis
 
     ''' <summary>
     ''' This handler is attached to the grid itself as well as to the colCompare combo. Return or
-    ''' Tab moves to colAcceptDay in the current row and puts focus on BtnAccept. CurrentRow must
-    ''' not be Nothing.
+    ''' Tab moves to colAcceptDay in the current row and puts focus on BtnAccept. Nothing happens
+    ''' when there is no current row.
     ''' </summary>
     Private Sub DGVSign_ComboBox_PreviewKeyDown(sender As System.Object, e As System.Windows.Forms.PreviewKeyDownEventArgs) Handles DGVSign.PreviewKeyDown
+
+        If DGVSign.CurrentRow Is Nothing Then
+            Exit Sub
+        End If
 
         If e.KeyCode = Keys.Return Or e.KeyData = Keys.Return _
         Or e.KeyCode = Keys.Tab Or e.KeyData = Keys.Tab Then
@@ -668,6 +672,7 @@ Public Class 商会_Basis
         Dim errName As String
         Dim incorrectName As String
         Dim CanSqlCreate As Boolean
+        Dim removedRow As DataGridViewRow
 
         Dim ii As Integer
         Dim Max As Integer
@@ -777,6 +782,7 @@ Public Class 商会_Basis
 
 
         '行を削除する
+        removedRow = DGVSign.Rows(RowCount)
         DGVSign.Rows.RemoveAt(RowCount)
 
         For ii = 0 To (DGVSign.Rows.Count - 1)
@@ -785,8 +791,15 @@ Public Class 商会_Basis
         Next
 
 
-        ' The grid row is already gone at this point, whether or not the save succeeds.
+        ' The grid row is put back if the save fails.
         CanSqlCreate = Me.CanSqlCreate()
+
+        If Not CanSqlCreate Then
+            DGVSign.Rows.Insert(RowCount, removedRow)
+            For ii = 0 To (DGVSign.Rows.Count - 1)
+                DGVSign.Rows(ii).Cells("colNum").Value = CStr(ii + 1)
+            Next
+        End If
 
         DGVSign.VirtualMode = True
         DGVSign.VirtualMode = False
@@ -1367,13 +1380,22 @@ Public Class 商会_Basis
             ' data.Rows needs a table.
             data = getTableData(CStr(sqlList(iCnt)), "署名簿情報検索中にエラーが発生しました。")
 
+            If data Is Nothing Then
+                IsExist = False
+                Exit For
+            End If
+
             If 0 < data.Rows.Count Then
+                Dim rowIdx As Integer = iCnt
+                If Not wRowCount.Equals(Integer.MinValue) AndAlso wRowCount <= iCnt Then
+                    rowIdx = iCnt + 1
+                End If
 
                 DGVSign.Select()
                 Me.Refresh()
-                Me.DGVSign.CurrentCell = Me.DGVSign.Item(DGVSign.Columns("colBook").Index, iCnt)
+                Me.DGVSign.CurrentCell = Me.DGVSign.Item(DGVSign.Columns("colBook").Index, rowIdx)
 
-                DGVSign.Rows(iCnt).Selected = True
+                DGVSign.Rows(rowIdx).Selected = True
 
 
                 IsExist = False
