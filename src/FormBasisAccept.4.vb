@@ -146,6 +146,7 @@ Partial Public Class FormBasisAccept
         Next intLoop
         frmDeputy = New AcceptAddDeputy(DataVoteInfo, frmOwner)
         frmDeputy.ShowDialog(Me)
+        frmDeputy.Dispose()
         Return True
     End Function
 
@@ -200,6 +201,7 @@ Partial Public Class FormBasisAccept
             If Not Msg.Show(Me, MessageID.ACCEPTQUS立会人未設定受付) Then
                 frmWitness = New AcceptAddWitness(DataVoteInfo, frmOwner)
                 frmWitness.ShowDialog(Me)
+                frmWitness.Dispose()
                 If Not WitnessName Is Nothing Then
                     If Not WitnessName(0) Is Nothing Or Not WitnessName(1) Is Nothing Then
                         ReDim strResult(1)
@@ -296,6 +298,9 @@ Partial Public Class FormBasisAccept
         ' other outcome reaches Exit Do after one pass.
         Do
             strSql = String.Empty
+            intUpdatedIDList.Clear()
+            listCheckDay.Clear()
+            listUser.Clear()
             Try
 
                 ' After a retry the connection was closed, so it is reopened here on every pass.
