@@ -122,7 +122,7 @@ Partial Public Class FormBasisAccept : Inherits FormBasisAcceptBase
                 'チェックOF状態では、投票状態「２：」によって投票情報の取消をするため
                 Dim idx_2 As Integer = Integer.MinValue
                 For i As Integer = 0 To Me.CANCEL_ENABLED_投票状態.Length - 1
-                    If Me.CANCEL_ENABLED_投票状態(i).Equals("2") Then
+                    If "2".Equals(Me.CANCEL_ENABLED_投票状態(i)) Then
                         idx_2 = i
                         Exit For
                     End If
