@@ -537,8 +537,6 @@ Partial Public Class FormBasisAccept
         mCanBefore = AppGlobal.User.IsEnabled(100)
         mCanAbsence = AppGlobal.User.IsEnabled(400)
 
-        mCanAbsence = True
-
         ' These age and move-period rules come from system settings, not from user permissions.
         mCanBefAgeBefore = AppGlobal.System.AcceptBefAgeBefore
         mCanAftAgeAbsent = AppGlobal.System.AcceptAftAgeAbsent
