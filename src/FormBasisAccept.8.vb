@@ -725,7 +725,6 @@ Partial Public Class FormBasisAccept
 
         If strSqlWhere.Length > 0 Then
             strSqlWhere &= " AND "
-            strSqlOrder &= ","
         End If
         strSqlWhere &= "d.[世帯コード]=" & Me.DataFamilyCode.ToString
         strSqlOrder = Me.AddSqlOrderString(strSqlOrder, "d.[世帯コード]ASC,d.[続柄コード]ASC,d.[生年月日]ASC,d.[カナ氏名]ASC")
@@ -767,16 +766,16 @@ Partial Public Class FormBasisAccept
             End If
         Next
 
-        If strBuff.Length < 1 Then
-            '何も無ければ名簿番号以外の入力という関係と判定
-            Return True
-        End If
-
         If intErrorIndex >= 0 Then
             'エラーあり
             AppGlobal.Msg.Show(Me, msg)
             CType(Tb.Item(intErrorIndex), TextBox).Select()
             Return False
+        End If
+
+        If strBuff.Length < 1 Then
+            '何も無ければ名簿番号以外の入力という関係と判定
+            Return True
         End If
 
         Tb.Clear()
