@@ -346,8 +346,8 @@ Public Class FormBasisAcceptBase
         ' This runs only when the date string does not parse: plain month arithmetic with the
         ' day kept as given. For example, month 11 plus 3 is 14, which gives year + 1 and
         ' month 2.
-        intAfterYear = intBeforeMonth \ 12
-        intAfterMonth = intBeforeMonth Mod 12
+        intAfterYear = (intBeforeMonth - 1) \ 12
+        intAfterMonth = ((intBeforeMonth - 1) Mod 12) + 1
         'int型に成型
         Return ((Day(0) + intAfterYear) * 10000) + (intAfterMonth * 100) + Day(2)
 
@@ -1666,7 +1666,7 @@ Public Class FormBasisAcceptBase
 
                             strResult = Nothing
                             strBarcode = String.Empty
-                            Exit For
+                            Return strBarcode
                         End If
                         strBarcode &= strResult
                     End If
