@@ -760,7 +760,7 @@ Public Class Login
 
         ' Rows with null or non-positive dates get Int32.MinValue (-2147483648) instead. The check
         ' runs first so clean tables skip the write.
-        If sqlHasData("SELECT TOP 1 * FROM 選挙人異動情報 WHERE [異動日] IS NULL OR [異動日]<=0 OR [異動処理日] IS NULL OR [異動処理日]<=0;") Then
+        If sqlHasData("SELECT TOP 1 * FROM 選挙人異動情報 WHERE [異動日] IS NULL OR [異動日]<=0 OR [異動届出日] IS NULL OR [異動届出日]<=0;") Then
             ' 異動日の設定がないレコードがある場合
             ' 異動日にInt.MinValueを設定
             ' 異動届出日にInt.MinValueを設定
@@ -803,7 +803,7 @@ Public Class Login
                     creatSql &= "[R動作区分] [tinyint] NOT NULL,[R詳細設定] [tinyint] NOT NULL,[R端末情報登録] [tinyint] NOT NULL,[UpdateTime] [datetime] NULL,"
                     creatSql &= "[UpdateUser] [nvarchar](20) COLLATE Japanese_CI_AS NULL);"
                     creatSql &= "ALTER TABLE [グループ情報] ADD CONSTRAINT [PK_グループ情報] PRIMARY KEY CLUSTERED ([グループ] ASC) ON [PRIMARY]"
-                Case DatabaseKind.MdbJet
+                Case DatabaseKind.MdbJet, DatabaseKind.MdbJetDouble
                     creatSql = "CREATE TABLE グループ情報([グループ] text(20) NOT NULL PRIMARY KEY,[レベル] byte NOT NULL,[R期日前受付] short NOT NULL,[R期日前代理登録] short NOT NULL,[R期日前入場券再発行] short NOT NULL,"
                     creatSql &= "[R期日前返票] short NOT NULL,[R期日前投票状況] short NOT NULL,[R当日投票受付] short NOT NULL,[R当日代理登録] short NOT NULL,[R当日入場券再発行] short NOT NULL,"
                     creatSql &= "[R当日返票] short NOT NULL,[R入場券返戻] short NOT NULL,[R入場券返戻世帯] short NOT NULL,[R不在受付] short NOT NULL,[R不在交付滞在地] short NOT NULL,"
@@ -916,7 +916,7 @@ Public Class Login
         '投票状態短縮名の訂正
         If sqlHasData("SELECT TOP 1 * FROM [汎用マスタ] WHERE [ID]= 'SET00' AND [CodeS] = 'TJO00' AND [DataS] = '投票状態短縮名';") Then
             strWkString = String.Empty
-            strWkString = "UPDATE [汎用マスタ] SET [DataS]='投票状態抄本表記' WHERE [CodeS] = 'TJO00';"
+            strWkString = "UPDATE [汎用マスタ] SET [DataS]='投票状態抄本表記' WHERE [ID]= 'SET00' AND [CodeS] = 'TJO00';"
             sqlExecuteUpdate(strWkString)
         End If
 
