@@ -320,7 +320,7 @@ Public Class MessageDialogError
             ReDim newText.SqlCmdParameterValue(Me.mMessageDbCommand.Parameters.Count - 1)
             For intIndex As Integer = 0 To Me.mMessageDbCommand.Parameters.Count - 1
                newText.SqlCmdParameterName(intIndex) = Me.mMessageDbCommand.Parameters(intIndex).ParameterName
-               newText.SqlCmdParameterValue(intIndex) = Me.mMessageDbCommand.Parameters(intIndex).Value.ToString()
+               newText.SqlCmdParameterValue(intIndex) = Convert.ToString(Me.mMessageDbCommand.Parameters(intIndex).Value)
             Next
          End If
       End If
@@ -396,7 +396,7 @@ Public Class MessageDialogError
                ' Each parameter goes on its own line, indented with a full-width space, as "name =
                ' value". The dashed line then divides the SQL block from the stack trace.
                strMessageSource = strMessageSource + System.Environment.NewLine _
-                                + "　" + Me.mMessageDbCommand.Parameters.Item(intParamIndex).ParameterName + " = " + Me.mMessageDbCommand.Parameters.Item(intParamIndex).Value.ToString()
+                                + "　" + Me.mMessageDbCommand.Parameters.Item(intParamIndex).ParameterName + " = " + Convert.ToString(Me.mMessageDbCommand.Parameters.Item(intParamIndex).Value)
             Next intParamIndex
          ElseIf ((Not Me.mMessageSource Is Nothing) AndAlso (Me.mMessageSource.Length > 0)) Then
             strMessageSource = Me.mMessageSource
