@@ -518,7 +518,7 @@ Module Module1
 
         lenBer = Len(BER)
         If lenBer < 12 Then
-            BER = Left(BER & "00000", 12)
+            BER = Left(BER & "000000000000", 12)
         End If
 
         wk = 0
@@ -906,9 +906,9 @@ Module Module1
             Case Else
                 If Mid(strErrNo, 1, 1) = "S" Then
                     strMsg1 = ErrorToString(Val(Mid(strErrNo, 2, Len(strErrNo) - 2)))
+                Else
+                    strMsg1 = "未定義エラーメッセージ" & strErrNo
                 End If
-
-                strMsg1 = "未定義エラーメッセージ" & strErrNo
 
         End Select
 
@@ -930,18 +930,18 @@ Module Module1
         wk = 0
 
         For i = 1 To 12
-            If i Mod 2 = 1 Then b = 3 Else b = 1
-            wk = wk + CShort(Mid(Code, i, 1)) * 3
+            If i Mod 2 = 1 Then b = 1 Else b = 3
+            wk = wk + CShort(Mid(Code, i, 1)) * b
         Next i
 
         wk = wk Mod 10
 
-        ChkDig = CStr(10 - wk)
+        ChkDig = CStr((10 - wk) Mod 10)
         Code = Code & ChkDig
 
         If FLG Then
             Return True
-        ElseIf Right(Code, 1) = ChkDig Then
+        ElseIf Mid(Code, 13, 1) = ChkDig Then
             Return True
         End If
 
@@ -1578,6 +1578,7 @@ Module Module1
             Case 3
         End Select
 
+        If Sql = "" Then Sql = "1 = 1"
         If AppGlobal.DB.Kind <> DatabaseKind.SqlServer Then
             Sql &= " AND (選挙ID = " & SEN_NO & " OR 選挙ID IS NULL)"
         End If
