@@ -68,7 +68,9 @@ Module アクセスレポート印刷
             End If
         Next printer
 
+        allPrinters.Dispose()
         searcher.Dispose()
+        printDoc.Dispose()
     End Function
 
     Public Function SetDefaultPrinter2(ByVal printerName As String) As Boolean
@@ -115,6 +117,8 @@ Module アクセスレポート印刷
         AcPrint = True
 
         Dim strFileName, strFullPath As String
+        Dim objOPMDB As clsOperateMDB = Nothing
+        Dim cmdDB As OleDbCommand = Nothing
         strFileName = FileName
 
         If Len(ReportName) = 0 Then
@@ -130,8 +134,6 @@ Module アクセスレポート印刷
         If BlnMdbIni = True Then
             Dim strMSG As String
             Dim strMdbFileName As String
-            Dim objOPMDB As clsOperateMDB
-            Dim cmdDB As OleDbCommand
             ' FileName is relative to the application folder; empty means tellaclp.mdb.
             ' strFullPath below must name the same file.
             If Not strFileName = "" Then
@@ -196,7 +198,9 @@ Module アクセスレポート印刷
 
         stepcnt = 4
         'プリント用のアクセス起動
-        ExecProc(strFullPath, ReportName)
+        If Not ExecProc(strFullPath, ReportName) Then
+            AcPrint = False
+        End If
         Exit Function
 Err:
         On Error Resume Next
@@ -206,6 +210,8 @@ Err:
             MsgBox(stepcnt & " :" & Err.Description)
         End If
         AcPrint = False
+        If Not cmdDB Is Nothing Then cmdDB.Dispose()
+        If Not objOPMDB Is Nothing Then objOPMDB.CloseConnection()
         FileClose(1)
         Exit Function
     End Function
@@ -524,11 +530,10 @@ Err:
                 ' The hour must be the first two characters, e.g. "0930" gives 9, so the result is
                 ' "午前９時" with full-width digits. Hours of 12 and above drop 12, so 12 gives
                 ' "午後０時".
-                wdstr = Left(wdstr, 2)
-                If CShort(wdstr) < 12 Then
-                    strRtn = "午前" & StrConv(CStr(CShort(wdstr)), VbStrConv.Wide) & "時"
+                If CShort(Left(wdstr, 2)) < 12 Then
+                    strRtn = "午前" & StrConv(CStr(CShort(Left(wdstr, 2))), VbStrConv.Wide) & "時"
                 Else
-                    strRtn = "午後" & StrConv(CStr(CShort(wdstr) - 12), VbStrConv.Wide) & "時"
+                    strRtn = "午後" & StrConv(CStr(CShort(Left(wdstr, 2)) - 12), VbStrConv.Wide) & "時"
                 End If
             Case "W4"    '時分
                 Ptr = 3
@@ -630,7 +635,13 @@ Err:
         On Error GoTo 0
         Exit Sub
 Err_ExcelPrint:
-        ' Only the Application is quit and released on the error path.
+        ' On the error path the workbook is closed without saving and all COM objects are released.
+        On Error Resume Next
+        If Not Book Is Nothing Then Book.Close(False)
+        MRComObject(ws)
+        MRComObject(sheets)
+        MRComObject(Book)
+        MRComObject(Books)
         Excel.Quit()
         MRComObject(Excel)
 

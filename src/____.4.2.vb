@@ -494,6 +494,11 @@ Partial Public Class 商会帳票
         ' On Error GoTo 0
         Exit Sub
 L0:
+        If Not xlsW Is Nothing Then xlsW.Close(False)
+        MRComObject(xlsT)
+        MRComObject(xlsS)
+        MRComObject(xlsW)
+        MRComObject(xlsk)
         xls.Quit()
         MRComObject(xls)
 
