@@ -117,6 +117,8 @@ Partial Public Class 商会帳票 : Inherits 帳票_Basis
             RepPath = My.Application.Info.DirectoryPath & "\RPT\" & rep_name & ".xls"
             If Not My.Computer.FileSystem.FileExists(RepPath) Then
                 MessageBox.Show("印刷ﾃﾞｰﾀ用ファイルを取得できません。", "印刷", MessageBoxButtons.OK, MessageBoxIcon.Error)
+                MstTable.Dispose()
+                XlsBook.Dispose()
                 Exit Function
             End If
         End If
@@ -177,10 +179,10 @@ Partial Public Class 商会帳票 : Inherits 帳票_Basis
                 .SheetNo = i_index - 1
                 If TmpPageNo(i_index) > pagestep Then
                     ' A sheet holds 60 records per printed page in two 30-row halves, so 30 rows
-                    ' are added for every full 60 records. For 130 records, 130 \ 60 = 2, and 2 *
-                    ' 60 / 2 = 60 rows. The product is always a multiple of 60, so the division by
-                    ' 2 is exact.
-                    OldItemCount = (((TmpPageNo(i_index) \ pagestep) * pagestep) / 2)
+                    ' are added for every page after the first. For 130 records, (130 - 1) \ 60 = 2,
+                    ' and 2 * 60 / 2 = 60 rows. The product is always a multiple of 60, so the
+                    ' division by 2 is exact.
+                    OldItemCount = ((((TmpPageNo(i_index) - 1) \ pagestep) * pagestep) / 2)
                     ' The inserted rows take the formatting of the row below the 署名番号 marker.
                     .RowInsert(r(1).Height + 2, OldItemCount)
                     For i = 1 To OldItemCount

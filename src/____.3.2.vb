@@ -109,6 +109,8 @@ Partial Public Class 商会帳票
 
                 Call System.Windows.Forms.MessageBox.Show("印刷ﾃﾞｰﾀ用ファイルを取得できません。", "印刷", MessageBoxButtons.OK, MessageBoxIcon.Error)
 
+                rs1.Dispose()
+                xls.Dispose()
                 Exit Function
 
             End If
@@ -155,9 +157,9 @@ Partial Public Class 商会帳票
 
                 If RowPage(i) > pitch Then
 
-                    ' Rows are added for pages beyond the first, 30 per whole page of records.
-                    ' E.g. 130 records → 130\60*60/2 = 60 rows, giving 90 rows for 3 pages.
-                    pagecnt = CInt((RowPage(i) \ pitch * pitch) / 2)
+                    ' Rows are added for pages beyond the first, 30 per page after the first.
+                    ' E.g. 130 records → (130-1)\60*60/2 = 60 rows, giving 90 rows for 3 pages.
+                    pagecnt = CInt(((RowPage(i) - 1) \ pitch * pitch) / 2)
                     Call .RowInsert(RepPOS(1).Height + 2, pagecnt)
                     '行複写処理
                     For cnt = 1 To pagecnt
@@ -356,6 +358,7 @@ ErrorHandler:
 
                 Call System.Windows.Forms.MessageBox.Show("印刷ﾃﾞｰﾀ用ファイルを取得できません。", "印刷", MessageBoxButtons.OK, MessageBoxIcon.Error)
 
+                xls.Dispose()
                 Exit Function
 
             End If
@@ -547,6 +550,7 @@ ErrorHandler:
 
                 Call System.Windows.Forms.MessageBox.Show("印刷ﾃﾞｰﾀ用ファイルを取得できません。", "印刷", MessageBoxButtons.OK, MessageBoxIcon.Error)
 
+                xls.Dispose()
                 Exit Function
 
             End If

@@ -98,6 +98,8 @@ Partial Public Class 商会帳票
             wSaveFilePath = My.Application.Info.DirectoryPath & "\RPT\" & rep_name & ".xls"
             If My.Computer.FileSystem.FileExists(wSaveFilePath) = False Then
                 MessageBox.Show("印刷ﾃﾞｰﾀ用ファイルを取得できません。", "印刷", MessageBoxButtons.OK, MessageBoxIcon.Hand)
+                RS.Dispose()
+                XlsCreator1.Dispose()
                 Exit Function
             End If
         End If
@@ -326,6 +328,8 @@ Partial Public Class 商会帳票
             wSaveFilePath = My.Application.Info.DirectoryPath & "\RPT\" & rep_name & ".xls"
             If My.Computer.FileSystem.FileExists(wSaveFilePath) = False Then
                 MessageBox.Show("印刷ﾃﾞｰﾀ用ファイルを取得できません。", "印刷", MessageBoxButtons.OK, MessageBoxIcon.Hand)
+                RS.Dispose()
+                XlsCreator1.Dispose()
                 Exit Function
             End If
         End If
