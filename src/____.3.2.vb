@@ -423,7 +423,7 @@ ErrorHandler:
         'ｴﾗｰ処理
 ErrorHandler:
         On Error GoTo 0
-        xls.Dispose()
+        If xls IsNot Nothing Then xls.Dispose()
         MsgBox(Err.Description, MsgBoxStyle.Critical + MsgBoxStyle.OkOnly, My.Application.Info.Description)
 
     End Function
@@ -633,7 +633,7 @@ ErrorHandler:
         'ｴﾗｰ処理
 ErrorHandler:
         On Error GoTo 0
-        xls.Dispose()
+        If xls IsNot Nothing Then xls.Dispose()
         MsgBox(Err.Description, MsgBoxStyle.Critical + MsgBoxStyle.OkOnly, My.Application.Info.Description)
 
     End Function
