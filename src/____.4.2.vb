@@ -451,7 +451,7 @@ Partial Public Class 商会帳票
     ''' <param name="PrevMode">プレビューフラグ</param>
     Private Sub ExcelPrint(ByVal PrevMode As Boolean)
 
-        ' On Error GoTo L0
+        On Error GoTo L0
 
 
         Dim xls As New Excel.Application
