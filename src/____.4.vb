@@ -325,7 +325,7 @@ Partial Public Class 施設一覧
             wTable = getHomeMasterData()
             ' Reading the record also fills the form through showHomeMasterData, so a delete by
             ' code shows which facility will be removed.
-            If (wTable Is Nothing Or wTable.Rows.Count < 1) Then
+            If (wTable Is Nothing OrElse wTable.Rows.Count < 1) Then
                 'データ無し
                 Call ShowInformationBox(Me, "該当する施設は、未登録または既に削除されています。")
                 HomeCodeTextbox.Select()
@@ -342,7 +342,7 @@ Partial Public Class 施設一覧
             wTable = checkVoteInformationData()
             ' A facility still recorded as an absentee facility in the vote records cannot be
             ' deleted.
-            If (wTable IsNot Nothing And wTable.Rows.Count > 0) Then
+            If (wTable IsNot Nothing AndAlso wTable.Rows.Count > 0) Then
                 Call ShowInformationBox(Me, "該当する施設は、投票情報に不在施設として登録されています。")
                 HomeCodeTextbox.Select()
                 Return False
@@ -354,7 +354,7 @@ Partial Public Class 施設一覧
             wTable = checkHomeClassMasterData()
             ' This looks up the selected district code in 施設分類マスタ. If the row is gone, the
             ' district list is reloaded before the user picks again.
-            If (wTable IsNot Nothing And wTable.Rows.Count < 1) Then
+            If (wTable IsNot Nothing AndAlso wTable.Rows.Count < 1) Then
                 Call ShowInformationBox(Me, "既に地区情報が変更されています。")
                 wMasterResult = getHomeClassMasterData()
                 DistrictCombobox.Select()
@@ -367,7 +367,7 @@ Partial Public Class 施設一覧
             wTable = checkHomeDivideMasterData()
             ' If the selected facility division is gone from its master table, the division list
             ' is reloaded.
-            If (wTable IsNot Nothing And wTable.Rows.Count < 1) Then
+            If (wTable IsNot Nothing AndAlso wTable.Rows.Count < 1) Then
                 Call ShowInformationBox(Me, "既に施設区分情報が変更されています。")
                 wResult = getHomeDivideMasterData()
                 HomeDivideCombobox.Select()
@@ -607,7 +607,7 @@ Partial Public Class 施設一覧
         '施設マスタ情報取得チェック
         '選択地区施設の情報を取得
         wTable = getHomeMasterData()
-        If (wTable Is Nothing Or wTable.Rows.Count < 1) Then
+        If (wTable Is Nothing OrElse wTable.Rows.Count < 1) Then
             'データ無し
             Call ShowInformationBox(Me, "該当する施設は、未登録または既に削除されています。")
             HomeCodeTextbox.Select()
@@ -617,7 +617,7 @@ Partial Public Class 施設一覧
         '投票情報の存在チェック
         '選択地区施設の投票情報の存在を取得
         wTable = checkVoteInformationData()
-        If (wTable IsNot Nothing And wTable.Rows.Count > 0) Then
+        If (wTable IsNot Nothing AndAlso wTable.Rows.Count > 0) Then
             Call ShowInformationBox(Me, "該当する施設は、投票情報に不在施設として登録されています。")
             HomeCodeTextbox.Select()
             Return False

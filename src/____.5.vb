@@ -120,7 +120,7 @@ Partial Public Class 施設一覧
         tmpDT = getHomeMasterData()
         ' No existing row for this district and facility number means a new registration (wKbn 0).
         ' Any existing row means an overwrite (wKbn 1).
-        If tmpDT Is Nothing Or tmpDT.Rows.Count < 1 Then
+        If tmpDT Is Nothing OrElse tmpDT.Rows.Count < 1 Then
             wKbn = 0
             msg = "該当の地区・施設番号で施設を新規登録します。↓登録して宜しいですか？"
         Else
@@ -142,7 +142,7 @@ Partial Public Class 施設一覧
         ' reloaded so the user must pick again before saving.
         tmpDT = checkHomeClassMasterData()
         '取得エラー以外
-        If tmpDT IsNot Nothing And tmpDT.Rows.Count < 1 Then
+        If tmpDT IsNot Nothing AndAlso tmpDT.Rows.Count < 1 Then
             ShowInformationBox(Me, "既に地区情報が変更されています。")
             cBuf = getHomeClassMasterData()
             Me.DistrictCombobox.Select()
@@ -154,7 +154,7 @@ Partial Public Class 施設一覧
         ' save is abandoned.
         tmpDT = checkHomeDivideMasterData()
         '取得エラー以外
-        If tmpDT IsNot Nothing And tmpDT.Rows.Count < 1 Then
+        If tmpDT IsNot Nothing AndAlso tmpDT.Rows.Count < 1 Then
             ShowInformationBox(Me, "既に施設区分情報が変更されています。")
             cBuf = getHomeDivideMasterData()
             Me.HomeDivideCombobox.Select()
@@ -527,6 +527,7 @@ Partial Public Class 施設一覧
                 wDT.Dispose()
                 wDT = Nothing
             End If
+            Exit Sub
         End Try
 
         'フォームインスタンスの生成
