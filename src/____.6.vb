@@ -95,8 +95,8 @@ Public Class 投票状況
     End Sub
 
     ''' <summary>
-    ''' Does the same lookup when focus leaves by Tab or mouse. Leaving _i_tok_0 by any route sends
-    ''' focus to _i_tok_1, so after Enter the lookup runs once from KeyUp and again here.
+    ''' Does the same lookup when focus leaves by Tab or mouse. After Enter, KeyUp sends focus from
+    ''' _i_tok_0 to _i_tok_1, so the lookup runs once from KeyUp and again here.
     ''' </summary>
     Private Sub _i_tok_Leave(ByVal sender As Object, ByVal e As System.EventArgs) Handles _i_tok_1.Leave, _i_tok_0.Leave
 
@@ -124,7 +124,6 @@ Public Class 投票状況
 
                 End If
 
-                _i_tok_1.Focus()
             Else
 
                 If Not Trim(_i_tok_1.Text) = "" Then
@@ -251,15 +250,20 @@ Public Class 投票状況
 
         errorNo = 1
 
-        Select Case Index
+        Try
+            Select Case Index
 
-            Case 0
-                F1(1)
+                Case 0
+                    F1(1)
 
-            Case 1
-                F1(0)
+                Case 1
+                    F1(0)
 
-        End Select
+            End Select
+        Catch ex As Exception
+            ' エラーログ出力
+            ShowErrorBox(AppGlobal.User, "帳票の作成中にエラーが発生しました。", ex, mySQL)
+        End Try
 
         d_keika.Text = ""
         d_keika.Refresh()
