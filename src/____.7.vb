@@ -750,7 +750,7 @@ Partial Public Class ホスト連携_ホスト転送
     Private Sub dgv転送項目_CellEnter(ByVal sender As Object, ByVal e As System.Windows.Forms.DataGridViewCellEventArgs) Handles dgv転送項目.CellEnter
 
         '選択セルの背景色を変更
-        dgv転送項目.CurrentCell.Style.BackColor = Color.LightGreen
+        If dgv転送項目.CurrentCell.Style.BackColor <> エラー背景色 Then dgv転送項目.CurrentCell.Style.BackColor = Color.LightGreen
 
         ' ImeMode changes only when the column changes, not when moving between rows in the same
         ' column.
