@@ -609,12 +609,14 @@ Public Class 詳細設定
             Me.DgvSENCOM.CurrentCell.RowIndex = Me.mPlaceAddCodeNum3 Then
                 If Not e.Control Is Nothing Then
                     Dim txt As TextBox = CType(e.Control, TextBox)
+                    RemoveHandler txt.KeyPress, AddressOf TextBox_KeyPress
                     AddHandler txt.KeyPress, AddressOf TextBox_KeyPress
                     Me.mbinput = True       '数値入力可能
                 End If
             Else
                 If Not e.Control Is Nothing Then
                     Dim txt As TextBox = CType(e.Control, TextBox)
+                    RemoveHandler txt.KeyPress, AddressOf TextBox_KeyPress
                     AddHandler txt.KeyPress, AddressOf TextBox_KeyPress
                     Me.mbinput = False       '文字入力可能(数値も使用)
                 End If
@@ -635,6 +637,7 @@ Public Class 詳細設定
             Me.DgvSystem.CurrentCell.RowIndex = Me.mRelationHostCode Then
                 If Not e.Control Is Nothing Then
                     Dim txt As TextBox = CType(e.Control, TextBox)
+                    RemoveHandler txt.KeyPress, AddressOf TextBox_KeyPress
                     AddHandler txt.KeyPress, AddressOf TextBox_KeyPress
                     Me.mbinput = True
                 End If
@@ -663,6 +666,7 @@ Public Class 詳細設定
             End If
             If Not e.Control Is Nothing Then
                 Dim txt As TextBox = CType(e.Control, TextBox)
+                RemoveHandler txt.KeyPress, AddressOf TextBox_KeyPress
                 AddHandler txt.KeyPress, AddressOf TextBox_KeyPress
                 Me.mbinput = False
             End If
@@ -682,6 +686,7 @@ Public Class 詳細設定
             If Me.DgvBefore.CurrentCell.RowIndex = Me.mUseAnotherPaperRptVote Then
                 If Not e.Control Is Nothing Then
                     Dim txt As TextBox = CType(e.Control, TextBox)
+                    RemoveHandler txt.KeyPress, AddressOf TextBox_KeyPress
                     AddHandler txt.KeyPress, AddressOf TextBox_KeyPress
                     Me.mbinput = True
                 End If
@@ -691,6 +696,7 @@ Public Class 詳細設定
             Else
                 If Not e.Control Is Nothing Then
                     Dim txt As TextBox = CType(e.Control, TextBox)
+                    RemoveHandler txt.KeyPress, AddressOf TextBox_KeyPress
                     AddHandler txt.KeyPress, AddressOf TextBox_KeyPress
                     Me.mbinput = False
                 End If
@@ -710,6 +716,7 @@ Public Class 詳細設定
             If Me.DgvAfter.CurrentCell.RowIndex = Me.mReactivationCount Then
                 If Not e.Control Is Nothing Then
                     Dim txt As TextBox = CType(e.Control, TextBox)
+                    RemoveHandler txt.KeyPress, AddressOf TextBox_KeyPress
                     AddHandler txt.KeyPress, AddressOf TextBox_KeyPress
                     Me.mbinput = True       '数値入力
                 End If
@@ -723,6 +730,7 @@ Public Class 詳細設定
             Else
                 If Not e.Control Is Nothing Then
                     Dim txt As TextBox = CType(e.Control, TextBox)
+                    RemoveHandler txt.KeyPress, AddressOf TextBox_KeyPress
                     AddHandler txt.KeyPress, AddressOf TextBox_KeyPress
                     Me.mbinput = False       '文字入力
                 End If
@@ -879,9 +887,9 @@ Public Class 詳細設定
             s = DgvSENCOM.Item(1, Me.mFontName).Value
             If s <> "" Then setSystem.FontName = s
 
-            ' Each length must be zero or more, and only a negative value is refused. On refusal
+            ' Each length must be zero or more, and an empty or negative value is refused. On refusal
             ' the cell is selected and the grid focused before returning False.
-            i = DgvSENCOM.Item(1, Me.mPlacePersonNumber).Value
+            i = Me.getCellInteger(DgvSENCOM.Item(1, Me.mPlacePersonNumber).Value)
             If i < 0 Then
                 Me.ShowInformationBox(Me, "個人番号の桁数を入力してください。")
                 DgvSENCOM.Item(1, Me.mPlacePersonNumber).Selected = True
@@ -890,7 +898,7 @@ Public Class 詳細設定
             End If
             setSystem.PlacePersonNumber = i
 
-            i = DgvSENCOM.Item(1, Me.mPlaceFamilyCode).Value
+            i = Me.getCellInteger(DgvSENCOM.Item(1, Me.mPlaceFamilyCode).Value)
             If i < 0 Then
                 Me.ShowInformationBox(Me, "世帯コードの桁数を入力してください。")
                 DgvSENCOM.Item(1, Me.mPlaceFamilyCode).Selected = True
@@ -899,7 +907,7 @@ Public Class 詳細設定
             End If
             setSystem.PlaceFamilyCode = i
 
-            i = DgvSENCOM.Item(1, Me.mPlaceRelationCode).Value
+            i = Me.getCellInteger(DgvSENCOM.Item(1, Me.mPlaceRelationCode).Value)
             If i < 0 Then
                 Me.ShowInformationBox(Me, "続柄コードの桁数を入力してください。")
                 DgvSENCOM.Item(1, Me.mPlaceRelationCode).Selected = True
@@ -908,7 +916,7 @@ Public Class 詳細設定
             End If
             setSystem.PlaceRelationCode = i
 
-            i = DgvSENCOM.Item(1, Me.mPlacePollsCode).Value
+            i = Me.getCellInteger(DgvSENCOM.Item(1, Me.mPlacePollsCode).Value)
             If i < 0 Then
                 Me.ShowInformationBox(Me, "投票区コードの桁数を入力してください。")
                 DgvSENCOM.Item(1, Me.mPlacePollsCode).Selected = True
@@ -917,7 +925,7 @@ Public Class 詳細設定
             End If
             setSystem.PlacePollsCode = i
 
-            i = DgvSENCOM.Item(1, Me.mCodeLenAccept).Value
+            i = Me.getCellInteger(DgvSENCOM.Item(1, Me.mCodeLenAccept).Value)
             If i < 0 Then
                 Me.ShowInformationBox(Me, "受付場所コードの桁数を入力してください。")
                 DgvSENCOM.Item(1, Me.mCodeLenAccept).Selected = True
@@ -926,7 +934,7 @@ Public Class 詳細設定
             End If
             setSystem.CodeLenAccept = i
 
-            i = DgvSENCOM.Item(1, Me.mCodeLenConstituency).Value
+            i = Me.getCellInteger(DgvSENCOM.Item(1, Me.mCodeLenConstituency).Value)
             If i < 0 Then
                 Me.ShowInformationBox(Me, "選挙区コードの桁数を入力してください。")
                 DgvSENCOM.Item(1, Me.mCodeLenConstituency).Selected = True
@@ -935,7 +943,7 @@ Public Class 詳細設定
             End If
             setSystem.CodeLenConstituency = i
 
-            i = DgvSENCOM.Item(1, Me.mCodeLenCounting).Value
+            i = Me.getCellInteger(DgvSENCOM.Item(1, Me.mCodeLenCounting).Value)
             If i < 0 Then
                 Me.ShowInformationBox(Me, "開票区コードの桁数を入力してください。")
                 DgvSENCOM.Item(1, Me.mCodeLenCounting).Selected = True
@@ -944,7 +952,7 @@ Public Class 詳細設定
             End If
             setSystem.CodeLenCounting = i
 
-            i = DgvSENCOM.Item(1, Me.mPlaceHomeCode1).Value
+            i = Me.getCellInteger(DgvSENCOM.Item(1, Me.mPlaceHomeCode1).Value)
             If i < 0 Then
                 Me.ShowInformationBox(Me, "施設番号の地区の桁数を入力してください。")
                 DgvSENCOM.Item(1, Me.mPlaceHomeCode1).Selected = True
@@ -953,7 +961,7 @@ Public Class 詳細設定
             End If
             setSystem.PlaceHomeCode1 = i
 
-            i = DgvSENCOM.Item(1, Me.mPlaceHomeCode2).Value
+            i = Me.getCellInteger(DgvSENCOM.Item(1, Me.mPlaceHomeCode2).Value)
             If i < 0 Then
                 Me.ShowInformationBox(Me, "施設番号の施設の桁数を入力してください。")
                 DgvSENCOM.Item(1, Me.mPlaceHomeCode2).Selected = True
@@ -962,7 +970,7 @@ Public Class 詳細設定
             End If
             setSystem.PlaceHomeCode2 = i
 
-            i = DgvSENCOM.Item(1, Me.mPlaceAddCodeTown).Value
+            i = Me.getCellInteger(DgvSENCOM.Item(1, Me.mPlaceAddCodeTown).Value)
             If i < 0 Then
                 Me.ShowInformationBox(Me, "住所コードの桁数（町丁目）を入力してください。")
                 DgvSENCOM.Item(1, Me.mPlaceAddCodeTown).Selected = True
@@ -971,7 +979,7 @@ Public Class 詳細設定
             End If
             setSystem.PlaceAddCodeTown = i
 
-            i = DgvSENCOM.Item(1, Me.mPlaceAddCodeNum1).Value
+            i = Me.getCellInteger(DgvSENCOM.Item(1, Me.mPlaceAddCodeNum1).Value)
             If i < 0 Then
                 Me.ShowInformationBox(Me, "住所コードの桁数（番地）を入力してください。")
                 DgvSENCOM.Item(1, Me.mPlaceAddCodeNum1).Selected = True
@@ -980,7 +988,7 @@ Public Class 詳細設定
             End If
             setSystem.PlaceAddCodeNum1 = i
 
-            i = DgvSENCOM.Item(1, Me.mPlaceAddCodeNum2).Value
+            i = Me.getCellInteger(DgvSENCOM.Item(1, Me.mPlaceAddCodeNum2).Value)
             If i < 0 Then
                 ShowInformationBox(Me, "住所コードの桁数（号）を入力してください。")
                 DgvSENCOM.Item(1, Me.mPlaceAddCodeNum2).Selected = True
@@ -989,7 +997,7 @@ Public Class 詳細設定
             End If
             setSystem.PlaceAddCodeNum2 = i
 
-            i = DgvSENCOM.Item(1, Me.mPlaceAddCodeNum3).Value
+            i = Me.getCellInteger(DgvSENCOM.Item(1, Me.mPlaceAddCodeNum3).Value)
             If i < 0 Then
                 ShowInformationBox(Me, "住所コードの桁数（枝番）を入力してください。")
                 DgvSENCOM.Item(1, Me.mPlaceAddCodeNum3).Selected = True
@@ -1054,7 +1062,7 @@ Public Class 詳細設定
         If s = "" Then
             setSystem.CustomCodeUse = False
         Else
-            setSystem.CustomCodeUse = False
+            setSystem.CustomCodeUse = True
         End If
         setSystem.CustomCode = s
 
@@ -1125,7 +1133,7 @@ Public Class 詳細設定
         ' codes, so the pair stays matched. Example: code "1" stores "gyy/MM/dd" and "MM/dd".
         s = DgvSystem.Item(1, Me.mPrtDateFormat).Value
 
-        If s < 0 Then
+        If s = "" OrElse s < 0 Then
             Me.ShowInformationBox(Me, "帳票印刷時の日付の表示形式を選択してください。")
             DgvSystem.Item(1, Me.mPrtDateFormat).Selected = True
             DgvSystem.Select()
@@ -1157,7 +1165,7 @@ Public Class 詳細設定
         b = Me.DgvSystem.Item(1, Me.mRevision).Value
         setSystem.Revision = b
 
-        i = Me.DgvSystem.Item(1, Me.mRelationSystemCode).Value
+        i = Me.getCellInteger(Me.DgvSystem.Item(1, Me.mRelationSystemCode).Value)
         If i < 0 Then
             Me.ShowInformationBox(Me, "続柄コードの１世代の桁数（システム側）を入力してください。")
             DgvSystem.Item(1, Me.mRelationSystemCode).Selected = True
@@ -1166,7 +1174,7 @@ Public Class 詳細設定
         End If
         setSystem.RelationSystemCode = i
 
-        i = Me.DgvSystem.Item(1, Me.mRelationHostCode).Value
+        i = Me.getCellInteger(Me.DgvSystem.Item(1, Me.mRelationHostCode).Value)
         If i < 0 Then
             Me.ShowInformationBox(Me, "続柄コードの１世代の桁数（HOST側）を入力してください。")
             DgvSystem.Item(1, Me.mRelationHostCode).Selected = True
@@ -1228,7 +1236,7 @@ Public Class 詳細設定
             b = Me.DgvBefore.Item(1, Me.mSubtractCountRetuen).Value
             setSystem.SubtractCountRetuen = b
 
-            i = Me.DgvBefore.Item(1, Me.mUseAnotherPaperRptVote).Value
+            i = Me.getCellInteger(Me.DgvBefore.Item(1, Me.mUseAnotherPaperRptVote).Value)
             If i < 0 Then
                 Me.ShowInformationBox(Me, "別紙を使用する代理投票件数を入力してください。")
                 DgvBefore.Item(1, Me.mUseAnotherPaperRptVote).Selected = True
@@ -1263,7 +1271,7 @@ Public Class 詳細設定
             b = Me.DgvAfter.Item(1, Me.mSumVoterAddAbsent).Value
             setSystem.SumVoterAddAbsent = b
 
-            i = Me.DgvAfter.Item(1, Me.mReactivationCount).Value
+            i = Me.getCellInteger(Me.DgvAfter.Item(1, Me.mReactivationCount).Value)
             If i < 0 Then
                 Me.ShowInformationBox(Me, "再起動メッセージを表示する受付動作回数を入力してください。")
                 DgvAfter.Item(1, Me.mReactivationCount).Selected = True
@@ -1304,6 +1312,11 @@ Public Class 詳細設定
         End If
 
         Return True
+    End Function
+    Private Function getCellInteger(ByVal value As Object) As Integer
+        '空欄は未入力として負の値を返す
+        If Me.GetString(value) = "" Then Return -1
+        Return CInt(value)
     End Function
     ''' <summary>
     ''' Fills the basic settings grid from AppGlobal.System. IsMaster makes every value cell
