@@ -173,7 +173,7 @@ Partial Public Class 情報修正_投票情報修正
         Dim strFuzaiKoufuIchigeShoriID As String = String.Empty   '不在交付一括処理ID
         Dim lngFuzaiKoufuIchigeShoriIDMax As Long = 2147483647
         strFuzaiKoufuIchigeShoriID = CType(DgvElectionList.Item(2, 38).Value, String)
-        If Not IsNumeric(strFuzaiKoufuIchigeShoriID) And strFuzaiKoufuIchigeShoriID.Length > 0 Then
+        If strFuzaiKoufuIchigeShoriID.Length > 0 AndAlso (Not IsNumeric(strFuzaiKoufuIchigeShoriID) OrElse Not Long.TryParse(StrConv(strFuzaiKoufuIchigeShoriID, VbStrConv.Narrow), System.Globalization.NumberStyles.Integer Or System.Globalization.NumberStyles.AllowThousands Or System.Globalization.NumberStyles.AllowDecimalPoint, System.Globalization.CultureInfo.CurrentCulture, lngFuzaiKoufuIchigeShoriID)) Then
             Me.ShowInformationBox(Me, "不在交付一括処理IDの値を設定することはできません。")
             Me.DgvElectionList.Item(2, 38).Style.BackColor = Color.Red
             Me.DgvElectionList.Item(2, 38).Selected = True
@@ -199,7 +199,7 @@ Partial Public Class 情報修正_投票情報修正
         Dim strFuzaiJuriIchigeShoriID As String = String.Empty   '不在受理一括処理ID値
         Dim lngFuzaiJuriIchigeShoriID As Long = 0                '不在受理一括処理ID
         strFuzaiJuriIchigeShoriID = CType(DgvElectionList.Item(2, 39).Value, String)
-        If Not IsNumeric(strFuzaiJuriIchigeShoriID) And strFuzaiJuriIchigeShoriID.Length > 0 Then
+        If strFuzaiJuriIchigeShoriID.Length > 0 AndAlso (Not IsNumeric(strFuzaiJuriIchigeShoriID) OrElse Not Long.TryParse(StrConv(strFuzaiJuriIchigeShoriID, VbStrConv.Narrow), System.Globalization.NumberStyles.Integer Or System.Globalization.NumberStyles.AllowThousands Or System.Globalization.NumberStyles.AllowDecimalPoint, System.Globalization.CultureInfo.CurrentCulture, lngFuzaiJuriIchigeShoriID)) Then
             Me.ShowInformationBox(Me, "不在受理一括処理IDの値を設定することはできません。")
 
             Me.DgvElectionList.Item(2, 39).Style.BackColor = Color.Red
@@ -225,7 +225,7 @@ Partial Public Class 情報修正_投票情報修正
         Dim strFuzaiHenpyoIchigeShoriID As String = String.Empty  '不在返票一括処理ID値
         Dim lngFuzaiHenpyoIchigeShoriID As Long = 0               '不在返票一括処理ID
         strFuzaiHenpyoIchigeShoriID = CType(DgvElectionList.Item(2, 40).Value, String)
-        If Not IsNumeric(strFuzaiHenpyoIchigeShoriID) And strFuzaiHenpyoIchigeShoriID.Length > 0 Then
+        If strFuzaiHenpyoIchigeShoriID.Length > 0 AndAlso (Not IsNumeric(strFuzaiHenpyoIchigeShoriID) OrElse Not Long.TryParse(StrConv(strFuzaiHenpyoIchigeShoriID, VbStrConv.Narrow), System.Globalization.NumberStyles.Integer Or System.Globalization.NumberStyles.AllowThousands Or System.Globalization.NumberStyles.AllowDecimalPoint, System.Globalization.CultureInfo.CurrentCulture, lngFuzaiHenpyoIchigeShoriID)) Then
             Me.ShowInformationBox(Me, "不在返票一括処理IDの値を設定することはできません。")
 
             Me.DgvElectionList.Item(2, 40).Style.BackColor = Color.Red
@@ -257,7 +257,7 @@ Partial Public Class 情報修正_投票情報修正
         Dim lngCounta As Long = Long.MinValue                 'カウンタ
         Dim lngCountaMAX As Long = 2147483647                 'カウンタ最大値
         strCoounta = CType(DgvElectionList.Item(2, 41).Value, String).Trim
-        If Not IsNumeric(strCoounta) And strCoounta.Length > 0 Then
+        If strCoounta.Length > 0 AndAlso (Not IsNumeric(strCoounta) OrElse Not Long.TryParse(StrConv(strCoounta, VbStrConv.Narrow), System.Globalization.NumberStyles.Integer Or System.Globalization.NumberStyles.AllowThousands Or System.Globalization.NumberStyles.AllowDecimalPoint, System.Globalization.CultureInfo.CurrentCulture, lngCounta)) Then
             Me.ShowInformationBox(Me, "カウンタの値を設定することはできません。")
 
             Me.DgvElectionList.Item(2, 41).Style.BackColor = Color.Red
