@@ -58,7 +58,7 @@ Public Class アカウントグループ設定
 
         dt = getUserInformationData()
 
-        If dt.Rows.Count < 1 Then
+        If dt Is Nothing OrElse dt.Rows.Count < 1 Then
 
             ShowInformationBox(Me, "一覧表示できるグループ情報がありません。")
 
@@ -420,7 +420,7 @@ Public Class アカウントグループ設定
                 ' Checked only when the name differs from the loaded one. A new row's original
                 ' name is Nothing, so its name is always checked against the table.
                 If Not DGVGroup.Rows(rCnt).Cells("col_Group").Value.Equals(DGVGroup.Rows(rCnt).Cells("col_BeforeGroup").Value) _
-                   AndAlso (Not checkTable Is Nothing And checkTable.Rows.Count > 0) Then
+                   AndAlso (Not checkTable Is Nothing AndAlso checkTable.Rows.Count > 0) Then
                     ShowInformationBox(Me, "既に同じグループが登録されています。")
                     Exit Sub
                 End If
@@ -599,7 +599,7 @@ Public Class アカウントグループ設定
 
         dt = getUserInformationData()
 
-        If dt.Rows.Count > 0 Then
+        If Not dt Is Nothing AndAlso dt.Rows.Count > 0 Then
             showUserInformationData(dt)
 
             ' Turned back on here because clearControls disables these buttons when there is
@@ -687,11 +687,11 @@ Public Class アカウントグループ設定
 
             If Not dt Is Nothing Then
                 dt.Dispose()
-
-                Me.Enabled = prevControlEnable
-
-                Return False
             End If
+
+            Me.Enabled = prevControlEnable
+
+            Return False
         End Try
 
         Me.Enabled = prevControlEnable
@@ -771,6 +771,7 @@ Public Class アカウントグループ設定
                             Exit For
                         End If
                     Next
+                    If Not result Then Exit For
                 Next
             End If
 
@@ -799,7 +800,7 @@ Public Class アカウントグループ設定
             Dim insertCount As Integer
             ' Each insert must report exactly one row. Zero is reported as the group possibly
             ' already existing.
-            If insertDataArray.Count > 0 Then
+            If result And insertDataArray.Count > 0 Then
                 For i As Integer = 0 To myTrn.Length - 1
                     For viewCnt As Integer = 0 To insertDataArray.Count - 1
                         Dim errorMsg As String
@@ -819,6 +820,7 @@ Public Class アカウントグループ設定
                             Exit For
                         End If
                     Next
+                    If Not result Then Exit For
                 Next
             End If
         Catch ex As MessageDialogErrorException
@@ -894,8 +896,8 @@ Public Class アカウントグループ設定
         For rCnt As Integer = 0 To DGVGroup.RowCount - 1
             If DGVGroup.Rows(rCnt).Cells("chSelect").Value Then
                 chkSelect.Add(DGVGroup.Rows(rCnt).Cells("chSelect").Value)
-                If DGVGroup.Rows(rCnt).Cells("col_Group").Value IsNot Nothing Then
-                    selectGroup.Add(DGVGroup.Rows(rCnt).Cells("col_Group").Value)
+                If DGVGroup.Rows(rCnt).Cells("col_BeforeGroup").Value IsNot Nothing Then
+                    selectGroup.Add(DGVGroup.Rows(rCnt).Cells("col_BeforeGroup").Value)
                 End If
                 If DGVGroup.Rows(rCnt).Cells("col_UpdateTime").Value IsNot Nothing Then
                     TimeAr.Add(DGVGroup.Rows(rCnt).Cells("col_UpdateTime").Value)
@@ -946,19 +948,19 @@ Public Class アカウントグループ設定
         For rCnt As Integer = 0 To DGVGroup.RowCount - 1
             ' CBool of an unset checkbox value gives False, so untouched rows, including the
             ' new-row placeholder, are skipped.
-            If CBool(DGVGroup.Rows(rCnt).Cells("chSelect").Value) And DGVGroup.Rows(rCnt).Cells("col_Group").Value IsNot Nothing Then
+            If CBool(DGVGroup.Rows(rCnt).Cells("chSelect").Value) And DGVGroup.Rows(rCnt).Cells("col_BeforeGroup").Value IsNot Nothing Then
                 Dim sql As String = "DELETE FROM グループ情報"
 
                 sql &= " WHERE [グループ] = "
 
-                sql &= "" & GetSqlStringValue(DGVGroup.Rows(rCnt).Cells("col_Group").Value.ToString.Trim) & ""
+                sql &= "" & GetSqlStringValue(DGVGroup.Rows(rCnt).Cells("col_BeforeGroup").Value.ToString.Trim) & ""
                 groupDeleteSQL.Add(sql)
 
                 ' Users belonging to a deleted group are deleted with it in the same transaction.
                 sql = "DELETE FROM ユーザー情報"
                 sql &= " WHERE [グループ] = "
 
-                sql &= "" & GetSqlStringValue(DGVGroup.Rows(rCnt).Cells("col_Group").Value.ToString.Trim) & ""
+                sql &= "" & GetSqlStringValue(DGVGroup.Rows(rCnt).Cells("col_BeforeGroup").Value.ToString.Trim) & ""
 
                 userDeleteSQL.Add(sql)
             End If
@@ -983,7 +985,7 @@ Public Class アカウントグループ設定
 
         dt = getUserInformationData()
 
-        If dt.Rows.Count > 0 Then
+        If Not dt Is Nothing AndAlso dt.Rows.Count > 0 Then
             showUserInformationData(dt)
         End If
 
@@ -1016,7 +1018,7 @@ Public Class アカウントグループ設定
             If DGVGroup.Rows(rCnt).Cells("chSelect").Value Then
                 dt = getUserInformationData(CStr(DGVGroup.Rows(rCnt).Cells("col_BeforeGroup").Value), CStr(DGVGroup.Rows(rCnt).Cells("col_UpdateUser").Value))
 
-                If dt.Rows.Count < 1 Then
+                If dt Is Nothing OrElse dt.Rows.Count < 1 Then
                     ShowInformationBox(Me, "該当する情報が変更されている可能性があります。↓この画面を閉じた後、↓状態を確認してください。")
                     Me.Enabled = prevControlEnable
                     Return False
@@ -1224,7 +1226,7 @@ Public Class アカウントグループ設定
         ' データ作成
         userTable = getUserInformationData()
 
-        If userTable.Rows.Count < 1 Then
+        If userTable Is Nothing OrElse userTable.Rows.Count < 1 Then
             ShowInformationBox(Me, "印刷できるグループ情報がありません。")
             objPrnMdb.mConnection.Close()
             Return Not result
