@@ -412,9 +412,15 @@ Public Class 端末情報登録
             Me.CmbTerminal.Select()
             Exit Sub
         End If
-        ' The cached object is edited in place and saved, so it holds the new values once
-        ' getInputValues returns True.
-        tmlSetting = DirectCast(mSettings.Item(CmbTerminal.SelectedIndex), TerminalSetting)
+        ' A separate copy is read from the database and edited, and it replaces the cached entry
+        ' only after it has been saved.
+        tmlSetting = New TerminalSetting()
+        Try
+            tmlSetting.GetSetting(AppGlobal.DB, DirectCast(CmbTerminal.SelectedItem, CodeItemString).Code)
+        Catch exp As Exception
+            Me.ShowErrorBox(AppGlobal.User, "端末設定の取得中にエラーが発生しました。", exp)
+            Exit Sub
+        End Try
 
         '画面から入力値を取得
         If Not Me.getInputValues(tmlSetting) Then
@@ -435,6 +441,7 @@ Public Class 端末情報登録
         End Try
 
         If blnResult Then
+            mSettings.Item(CmbTerminal.SelectedIndex) = tmlSetting
             '更新ID
             strUpdateID = AppGlobal.Terminal.ComputerName.ToUpper
             ' The comparison ignores case. Only when the edited terminal is the one this computer
@@ -688,8 +695,7 @@ Public Class 端末情報登録
         '宣誓書ラベル発行方法の選択
         Dim intLbl As Integer
         ' Values are copied into setTerminal as each check passes. If a later check fails, the
-        ' earlier fields are already changed on the object, which is the cached entry in
-        ' mSettings.
+        ' earlier fields are already changed on the object passed in.
         Dim rdoBfrOathLabel As RadioButton
         Dim intLblKind As OathLabelKind
         Dim rdoAbsentOathLabel As RadioButton
