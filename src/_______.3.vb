@@ -342,12 +342,14 @@ Public Class バーコード設定
                 End If
 
                 'チェックと作業データの作成
-                For intLCount As Integer = 0 To Me.LstItem.Items.Count - 1
+                For intLCount As Integer = 0 To Me.LIST_ITEM_CODE.Length - 1
 
-                    ' A list entry with the same code is compared against the entered width. If
-                    ' the entry's format is longer, the user must confirm, and answering no aborts
-                    ' the save.
-                    Dim bciItem As BarcodeItem = CType(Me.LstItem.Items(intLCount), BarcodeItem)
+                    ' The default format for the same code is compared against the entered width.
+                    ' If the default format is longer, the user must confirm, and answering no
+                    ' aborts the save.
+                    Dim bciItem As BarcodeItem = Me.mSaveItems(intMCount).Clone()
+                    bciItem.Code = Me.LIST_ITEM_CODE(intLCount)
+                    bciItem.Format = Me.LIST_ITEM_DEFAULT_FORMAT(intLCount)
 
                     '同じコードの場合
                     If bciItem.Code = Me.mSaveItems(intMCount).Code Then
