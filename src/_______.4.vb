@@ -777,7 +777,7 @@ Public Class 商会_検索登録
 
         If Me.CheckInpEdaban(pbNumber) = True Then
             ' The label name is padded to two digits, so for example "5" becomes Lbl05.
-            lblName = "Lbl" & Me.TxtExeDayID.Text.PadLeft(2, "0"c)
+            lblName = "Lbl" & pbNumber.ToString(BARCODE_ELECTION_ID_FORMAT)
             Lbl = DirectCast(Me.Controls.Item(lblName), Label)
 
             If Lbl.BackColor.Equals(SenkyokenKoSuuDefaultBackColor) AndAlso
