@@ -359,7 +359,7 @@ Friend Class 商工会議所帳票
                     Myrow = DB.GetDataTable(MySQL)
                     For X = 0 To Myrow.Rows.Count - 1
                         If Not IsDBNull(Myrow.Rows(X).Item("CD").Value) _
-                            And (Myrow.Rows(X).Item("CD").Value <> 0) Then
+                            AndAlso (Myrow.Rows(X).Item("CD").Value <> 0) Then
                             ' A k_cunt code starting with "131" uses its last two digits as the
                             ' column; for example, "13105" goes to column 5, sheet row 6. All
                             ' other codes add into column 24, sheet row 25.
@@ -380,7 +380,7 @@ Friend Class 商工会議所帳票
                 Myrow = DB.GetDataTable(MySQL)
                 For X = 0 To Myrow.Rows.Count - 1
                     If Not IsDBNull(Myrow.Rows(X).Item("CD").Value) _
-                        And (Myrow.Rows(X).Item("CD").Value <> 0) Then
+                        AndAlso (Myrow.Rows(X).Item("CD").Value <> 0) Then
                         If VB.Left(Myrow.Rows(X).Item("CD").Value, 3) = "131" Then '-03/03/05-
                             Line_Cnt(3, CShort(VB.Right(Myrow.Rows(X).Item("CD").Value, 2))) _
                                 = Myrow.Rows(X).Item("CNT").Value
