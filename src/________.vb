@@ -667,6 +667,7 @@ Partial Public Class 受付画面制御設定
             datItemLevel = AppGlobal.DB.GetDataTable(strSQL)
         Catch ex
             Me.ShowErrorBox(AppGlobal.User, "情報の取得中にエラーが発生しました。", ex, strSQL)
+            datItemLevel = getMasterTable(Nothing)
             '失敗
             result = False
         End Try
