@@ -13,6 +13,12 @@ Public Class サーバー管理_初期化
     ''' </summary>
     Dim ViewNameArray As New ArrayList
 
+    ''' <summary>
+    ''' This is set when checkTable or checkView cannot read the table list. ClearDBData then
+    ''' clears nothing.
+    ''' </summary>
+    Dim TableListFailed As Boolean = False
+
 #End Region
 
 #Region "Event処理"
@@ -113,6 +119,7 @@ Public Class サーバー管理_初期化
                 Dim tableNameArray As String()
 
                 tableDataArray = New ArrayList
+                TableListFailed = False
 
                 ' The UI rules leave four reachable states. With both unchecked, everything is
                 ' cleared, including election info and the execution date master. With only
@@ -248,6 +255,10 @@ Public Class サーバー管理_初期化
         Dim bError As Boolean = False
         Dim dbKind As DatabaseKind
 
+        If TableListFailed Then
+            Return False
+        End If
+
         '選択されたテーブル名チェック初期化処理。
         dbKind = AppGlobal.DB.GetSettingDatabaseKind()
         If dbKind.Equals(DatabaseKind.SqlServer) Then
@@ -273,9 +284,9 @@ Public Class サーバー管理_初期化
                         If ViewNameArray.Contains(tableNameArray(i)) = True Then
                             commandArray(j).CommandText = "DELETE FROM " & tableNameArray(i) & ""
                         End If
-                        ret = commandArray(j).ExecuteNonQuery()
                         nowExecErrorTable = tableNameArray(i)
                         nowExecErrorSql = commandArray(j).CommandText
+                        ret = commandArray(j).ExecuteNonQuery()
                     Next
                 Next
             Catch ex2 As Exception
@@ -286,10 +297,10 @@ Public Class サーバー管理_初期化
             Try
                 If transactionArray IsNot Nothing Then
                     For i As Integer = 0 To transactionArray.Length - 1
-                        ' In the SQL Server pass result is still True here, so each transaction
-                        ' commits. Failures are recorded in bError instead, which sends the work
-                        ' to the DELETE block below.
-                        If result = True Then
+                        ' In the SQL Server pass each transaction commits only when no TRUNCATE
+                        ' failed. A failure is recorded in bError, the transactions roll back, and
+                        ' the work goes to the DELETE block below.
+                        If bError = False Then
                             transactionArray(i).Commit()
                         Else
                             transactionArray(i).Rollback()
@@ -334,9 +345,9 @@ Public Class サーバー管理_初期化
                     For j As Integer = 0 To transactionArray.Length - 1
                         commandArray(j).CommandTimeout = 0
                         commandArray(j).CommandText = "DELETE FROM " & tableNameArray(i) & ""
-                        ret = commandArray(j).ExecuteNonQuery()
                         nowExecTable = tableNameArray(i)
                         nowExecSql = commandArray(j).CommandText
+                        ret = commandArray(j).ExecuteNonQuery()
                     Next
                 Next
             Catch ex As MessageDialogErrorException
@@ -440,6 +451,7 @@ Public Class サーバー管理_初期化
                     Next
                 Catch ex As Exception
                     Call ShowErrorBox(AppGlobal.User, "テーブル情報取得中にエラーが発生しました。", ex)
+                    TableListFailed = True
                     If nowTableData IsNot Nothing Then
                         ' The table is released and set to Nothing here, so the cleanup below does
                         ' not dispose it twice.
@@ -490,6 +502,7 @@ Public Class サーバー管理_初期化
                     Next
                 Catch ex As Exception
                     Call ShowErrorBox(AppGlobal.User, "テーブル情報取得中にエラーが発生しました。", ex)
+                    TableListFailed = True
                     connection.Close()
                 End Try
 
@@ -537,6 +550,7 @@ Public Class サーバー管理_初期化
                     Next
                 Catch ex As Exception
                     Call ShowErrorBox(AppGlobal.User, "ビュー情報取得中にエラーが発生しました。", ex, viewSearchSql)
+                    TableListFailed = True
                     If nowTableData IsNot Nothing Then
                         nowTableData.Dispose()
                         nowTableData = Nothing
@@ -573,6 +587,7 @@ Public Class サーバー管理_初期化
                     Next
                 Catch ex As Exception
                     Call ShowErrorBox(AppGlobal.User, "ビュー情報取得中にエラーが発生しました。", ex)
+                    TableListFailed = True
                     connection.Close()
                 End Try
 
