@@ -415,7 +415,7 @@ Partial Public Class 情報修正_投票情報修正
             datWork = MyBase.GetDate(datVote("返票受付日"))
             '日付文字列のフォーマット
             If datWork <> Date.MinValue Then
-                strWork = AppGlobal.Format.ToJP(datWork, SETTLED_FORMAT)
+                strWork = AppGlobal.Format.ToJP(datWork)
             End If
             '値をセット 
             DgvElectionList(0, 32).Value = p_strGridKoumoku(32)
