@@ -61,8 +61,8 @@ Partial Public Class 情報修正_投票情報修正
         End Try
         ' The row is inserted only when this form has not saved before (VoteFlg is False) and the
         ' lookup above found no matching row. In every other case the existing row is updated.
-        ' Because VoteFlg becomes True at the end of every call that gets past the confirmation
-        ' prompt, even a failed one, each later call on this form takes the UPDATE path.
+        ' Because VoteFlg becomes True at the end of every call that saves successfully, each
+        ' later call on this form takes the UPDATE path.
         If VoteFlg = False And Flg = False Then
             Try
                 'SQL文の作成
@@ -231,7 +231,7 @@ Partial Public Class 情報修正_投票情報修正
         Me.UseWaitCursor = False
         Me.Cursor = Cursors.Default
         Me.Enabled = True
-        VoteFlg = True
+        If b = True Then VoteFlg = True
         Return b
     End Function
     ''' <summary>
