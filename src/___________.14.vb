@@ -72,7 +72,6 @@ Public Class 端末情報登録_接続設定
                 modeKind = TerminalModeKind.SPECIFIC
             End If
         End If
-        AppGlobal.Terminal.ModeKind = modeKind
 
         '指定データベース種類確認
         Dim kind As DatabaseKind = DatabaseKind.None
@@ -137,7 +136,7 @@ Public Class 端末情報登録_接続設定
             Exit Sub
         ElseIf val.Length > 0 And cat.Length < 1 Then
             Me.ShowErrorBox(AppGlobal.User, Me.LblSqlCatalog.Text & "を指定してください。")
-            Me.TxtSqlServer.Focus()
+            Me.TxtSqlCatalog.Focus()
             Exit Sub
         End If
         Dim iflw As Boolean = Me.RdoSqlLoginWindows.Checked
@@ -179,7 +178,7 @@ Public Class 端末情報登録_接続設定
 
         'MDBの場合
         Dim path As String = Me.TxtMdbPath.Text.Trim
-        If path.Length < 1 AndAlso kind = DatabaseKind.MdbJet Then
+        If path.Length < 1 AndAlso (kind = DatabaseKind.MdbJet OrElse kind = DatabaseKind.MdbJetDouble) Then
             Me.ShowErrorBox(AppGlobal.User, Me.LblMdbPath.Text & "を指定してください。")
             Me.TxtMdbPath.Focus()
             Exit Sub
@@ -243,6 +242,7 @@ Public Class 端末情報登録_接続設定
         ' After a failed save the form stays open and the edit flag stays set, so closing will
         ' still ask.
         If suc = False Then Return
+        AppGlobal.Terminal.ModeKind = modeKind
 
         '情報メッセージの送信
         Dim info As String = "設定を保存しました。"
@@ -481,7 +481,8 @@ Public Class 端末情報登録_接続設定
     End Sub
 
     Private Sub TextInput_TextChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles TxtMdbPassword.TextChanged, TxtMdbPath.TextChanged, TxtSqlCatalog.TextChanged, _
-         TxtSqlPassword.TextChanged, TxtSqlPort.TextChanged, TxtSqlServer.TextChanged, TxtSqlUserID.TextChanged
+         TxtSqlPassword.TextChanged, TxtSqlPort.TextChanged, TxtSqlServer.TextChanged, TxtSqlUserID.TextChanged, _
+         TxtMdbPathSub.TextChanged, TxtMdbPasswordSub.TextChanged
         '編集が行われた
 
         Me.mFlagEdit = True
