@@ -606,7 +606,7 @@ Partial Public Class ホスト連携_ホスト転送
 						cmbレイアウト設定.SelectedIndex = 0
 					End If
 				End With
-				If blnReturn = False Then
+				If blnReturn = False AndAlso strMsg <> "" Then
 					ShowErrorBox(User, strMsg)
 				End If
 			End If
