@@ -598,15 +598,16 @@ Partial Public Class ホスト連携_ホスト転送
                 If reader.Read() Then
                     列件数 = CDB.NullToSpace(reader.Item("件数")).ToString        '転送件数
                 End If
-                reader.Close()
             Catch objAcsEx As MessageDialogErrorException
                 objrdex = objAcsEx
             Catch ex As Exception
                 objrdex = New ExceptionDbSelect(ex.Message, ex)
+            Finally
+                reader.Close()
             End Try
             If objrdex IsNot Nothing Then
                 マウスポインタ設定(False)
-                Me.ShowErrorBox(AppGlobal.User, "転送件数データの取得でエラーが発生しました。", mobjホスト転送管理.発生例外)  '条件作成中であれば条件作成中のままとする
+                Me.ShowErrorBox(AppGlobal.User, "転送件数データの取得でエラーが発生しました。", objrdex)  '条件作成中であれば条件作成中のままとする
             End If
         End If
         ' The "no data" message is shown here; the caller just skips extraction on 0.
