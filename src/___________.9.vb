@@ -266,9 +266,16 @@ Partial Public Class 情報修正_投票情報修正
     '----------------------------------------------------------------------
     Private Sub DgvElectionList_EditingControlShowing(ByVal sender As Object, ByVal e As System.Windows.Forms.DataGridViewEditingControlShowingEventArgs) Handles DgvElectionList.EditingControlShowing
 
+        ' The grid reuses its editing control, so the previous handler is removed first.
+        Dim txtShown As TextBox = TryCast(e.Control, TextBox)
+        If txtShown IsNot Nothing Then
+            RemoveHandler txtShown.KeyPress, AddressOf TextBox_KeyPress
+        End If
+        mbinput = False
+
         If DgvElectionList.CurrentCell.ColumnIndex = 2 Then
             ' Rows 38 to 42 of column 2 get the digit and decimal rule. The rows listed in the
-            ' next test get no handler and leave mbinput unchanged.
+            ' next test get no handler.
             If DgvElectionList.CurrentCell.RowIndex = 38 Or DgvElectionList.CurrentCell.RowIndex = 39 Or DgvElectionList.CurrentCell.RowIndex = 40 Or DgvElectionList.CurrentCell.RowIndex = 41 Or DgvElectionList.CurrentCell.RowIndex = 42 Then
                 If e.Control IsNot Nothing Then
                     ' The cast assumes column 2 edits through a TextBox; any other editing control
