@@ -54,9 +54,9 @@ Public Class バックアップリストア共通
         ' Writes filePaths(i) into one zip under the entry name fileNames(i); the arrays are
         ' paired by index, so fileNames needs at least as many entries as filePaths. Failures are
         ' caught and returned, with step_info naming the phase.
-        Dim fos As java.io.FileOutputStream
-        Dim zos As ZipOutputStream
-        Dim fis As java.io.FileInputStream
+        Dim fos As java.io.FileOutputStream = Nothing
+        Dim zos As ZipOutputStream = Nothing
+        Dim fis As java.io.FileInputStream = Nothing
         Dim data() As SByte
         Dim len As Integer
         Dim i As Integer
@@ -118,6 +118,19 @@ Public Class バックアップリストア共通
             stエラー.strメッセージ = step_info & "でエラーが発生しました。"
             stエラー.objException = ex
             stエラー.strエラーSql = ""
+        Finally
+            Try
+                If fis IsNot Nothing Then fis.close()
+            Catch
+            End Try
+            Try
+                If zos IsNot Nothing Then zos.close()
+            Catch
+            End Try
+            Try
+                If fos IsNot Nothing Then fos.close()
+            Catch
+            End Try
         End Try
         Return stエラー
     End Function
@@ -142,13 +155,15 @@ Public Class バックアップリストア共通
         Dim stエラー As New stエラー情報
         ' Reset first, so no match or an early failure reports False.
         isExists = False
+        Dim fis As java.io.FileInputStream = Nothing
+        Dim zis As java.util.zip.ZipInputStream = Nothing
+        Dim fos As java.io.FileOutputStream = Nothing
         Try
             step_info = "ＺＩＰ解凍の準備"
-            Dim fis As New java.io.FileInputStream(zipPath)
-            Dim zis As New java.util.zip.ZipInputStream(fis)
+            fis = New java.io.FileInputStream(zipPath)
+            zis = New java.util.zip.ZipInputStream(fis)
             Dim entry As java.util.zip.ZipEntry
             Dim name As String
-            Dim fos As java.io.FileOutputStream
             Dim lastUpdateTime As Long
             Dim len As Integer
             Dim data() As SByte
@@ -204,6 +219,19 @@ Public Class バックアップリストア共通
             stエラー.strメッセージ = step_info & "でエラーが発生しました。"
             stエラー.objException = ex
             stエラー.strエラーSql = ""
+        Finally
+            Try
+                If fos IsNot Nothing Then fos.close()
+            Catch
+            End Try
+            Try
+                If zis IsNot Nothing Then zis.close()
+            Catch
+            End Try
+            Try
+                If fis IsNot Nothing Then fis.close()
+            Catch
+            End Try
         End Try
         Return stエラー
     End Function
