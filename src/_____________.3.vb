@@ -417,7 +417,7 @@ Public Class 端末情報登録_サブ接続設定
     Private Sub TextInput_TextChanged(ByVal sender As Object, ByVal e As System.EventArgs) _
             Handles TxtSqlUserID.TextChanged, TxtSqlServer.TextChanged, _
                     TxtSqlPort.TextChanged, TxtSqlCatalog.TextChanged, _
-                    TxtSqlPassword.TextChanged, TxtSqlPassword.TextChanged, _
+                    TxtSqlPassword.TextChanged, TxtSubConnecting.TextChanged, _
                     TxtToSubPassword.TextChanged
 
         mFlagEdit = True
