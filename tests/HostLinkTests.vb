@@ -200,26 +200,32 @@ Public Class HostLinkTests
         Assert.False(txt.Open(Path.Combine(mDir, "no", "t.txt"), enc))
     End Sub
 
+    ''' <summary>Imports the lines through ホスト連携_名簿データ取込 with the register layout (number, district, kana, kanji, birthday, 町会, movement) and gives its result text</summary>
+    Private Function RegisterImport(ByVal lines As String, ByVal ans As Answerer) As String
+        Dim file As String = Path.Combine(mDir, "host.csv")
+        IO.File.WriteAllText(file, lines, Encoding.GetEncoding(932))
+        Using frm As New ホスト連携_名簿データ取込()
+            Open(frm, Function() frm.cmbレイアウト.Items.Count > 0)
+            frm.txtレイアウト名.Text = "名簿"
+            frm.txt取込ファイル.Text = file
+            frm.chk論理エラーログ.Checked = True
+            For Each r In {"1|001|n10", "2|021|3", "3|042|30", "4|043|z30", "5|044|d||yyyymmdd", "6|920|20", "7|312|jiyu|0||12", "7|313|jiyu|0||13", "8|141|d||yyyymmdd"}
+                Dim v() As String = (r & "|||").Split("|"c)
+                frm.dgv取込項目.Rows.Add(v(0), v(1), "", "", v(2), v(3), v(4), v(5), v(0) = "1")
+            Next
+            frm.cmd設定更新.PerformClick()
+            frm.cmd取込実行.PerformClick()
+            Return frm.txt取込結果.Text
+        End Using
+    End Function
+
     <Fact>
     Public Sub RegisterImport_RegistersTheGoodRecords_AndLogsTheBadOneInstead()
-        Dim file As String = Path.Combine(mDir, "host.csv")
-        IO.File.WriteAllText(file, "9101,001,ﾀﾅｶ ｲﾁﾛｳ,田中　一郎,19700401,西町会,12,20310610" & vbCrLf &
-                                   "X102,002,ﾔﾉ ﾕｷ,矢野　雪,19801301,,," & vbCrLf, Encoding.GetEncoding(932))
         Using ans As New Answerer()
-            Using frm As New ホスト連携_名簿データ取込()
-                Open(frm, Function() frm.cmbレイアウト.Items.Count > 0)
-                frm.txtレイアウト名.Text = "名簿"
-                frm.txt取込ファイル.Text = file
-                frm.chk論理エラーログ.Checked = True
-                For Each r In {"1|001|n10", "2|021|3", "3|042|30", "4|043|z30", "5|044|d||yyyymmdd", "6|920|20", "7|312|jiyu|0||12", "7|313|jiyu|0||13", "8|141|d||yyyymmdd"}
-                    Dim v() As String = (r & "|||").Split("|"c)
-                    frm.dgv取込項目.Rows.Add(v(0), v(1), "", "", v(2), v(3), v(4), v(5), v(0) = "1")
-                Next
-                frm.cmd設定更新.PerformClick()
-                frm.cmd取込実行.PerformClick()
-                Assert.Contains("データ取込を終了しました。", ans.Texts)
-                Assert.Contains("新規登録件数　1", frm.txt取込結果.Text)
-            End Using
+            Dim result As String = RegisterImport("9101,001,ﾀﾅｶ ｲﾁﾛｳ,田中　一郎,19700401,西町会,12,20310610" & vbCrLf &
+                                                  "X102,002,ﾔﾉ ﾕｷ,矢野　雪,19801301,,," & vbCrLf, ans)
+            Assert.Contains("データ取込を終了しました。", ans.Texts)
+            Assert.Contains("新規登録件数　1", result)
         End Using
         Assert.Equal({"9101|001|ﾀﾅｶ ｲﾁﾛｳ|田中　一郎|19700401|1"}, Rows("SELECT 個人番号, 投票区コード, カナ氏名, 漢字氏名, 生年月日, 選挙人属性 FROM 選挙人台帳 WHERE 個人番号 > 9100 AND 執行日 = ?"))
         Assert.Equal({"9101|西町会"}, Rows("SELECT 個人番号, 項目１ FROM 選挙人台帳付帯情報 WHERE 個人番号 > 9100 AND 執行日 = ?"))
@@ -229,6 +235,17 @@ Public Class HostLinkTests
         Assert.Contains("行2 強制登録不可" & vbTab & "データ「X102,002,ﾔﾉ ﾕｷ,矢野　雪,19801301,,,」", log)
         Assert.Contains("列:1" & vbTab & vbTab & "データ「X102」" & vbTab & "エラー内容「数値以外のデータ」", log)
         Assert.Contains("列:5" & vbTab & vbTab & "データ「19801301」" & vbTab & "エラー内容「日付形式不一致」", log)
+    End Sub
+
+    <Fact>
+    Public Sub RegisterImport_AShortRecordTakesNoFieldOfTheRecordBefore()
+        Using ans As New Answerer()
+            Dim result As String = RegisterImport("9101,001,ﾀﾅｶ ｲﾁﾛｳ,田中　一郎,19700401,西町会,12,20310610" & vbCrLf &
+                                                  "9102,001,ﾔﾉ ﾕｷ,矢野　雪,19800101" & vbCrLf, ans)
+            Assert.Contains("新規登録件数　2", result)
+        End Using
+        Assert.Equal({"9101|西町会"}, Rows("SELECT 個人番号, 項目１ FROM 選挙人台帳付帯情報 WHERE 個人番号 > 9100 AND 執行日 = ?"))
+        Assert.Equal({"9101|0|12|20310610"}, Rows("SELECT 個人番号, 異動事由種別, 異動事由コード, 異動日 FROM 選挙人異動情報 WHERE 個人番号 > 9100 AND 執行日 = ?"))
     End Sub
 
     ''' <summary>A register import engine with one layout row at position 1, checked as the import screen does</summary>
