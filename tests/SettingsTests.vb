@@ -203,6 +203,28 @@ Public Class SettingsTests
     End Sub
 
     <Fact>
+    Public Sub GroupSetting_DeletesTheStoredGroupOfARenamedRow()
+        AddGroup("TGRPA", 90)
+        AddGroup("TGRPB", 90)
+        Exec("INSERT INTO [ユーザー情報]([ID],[パスワード],[グループ],[UpdateUser]) VALUES('tuser','x','TGRPB','admin');")
+        Try
+            Using answers As New DialogAnswerer()
+                Dim frm As アカウントグループ設定 = Open(New アカウントグループ設定())
+                Dim grid As DataGridView = Find(Of DataGridView)(frm, "DGVGroup")
+                Dim row As DataGridViewRow = GroupRow(grid, "TGRPA")
+                row.Cells(grid.Columns("col_Group").Index).Value = "TGRPB"
+                row.Cells(grid.Columns("chSelect").Index).Value = True
+                frm.BtnDelete.PerformClick()
+                frm.Close()
+            End Using
+            Assert.Equal({"TGRPB"}, AppGlobal.DB.GetDataTable("SELECT [グループ] FROM [グループ情報] WHERE [グループ] LIKE 'TGRP%';").Rows.Cast(Of DataRow)().Select(Function(r) CStr(r(0))))
+            Assert.Equal("TGRPB", Value("SELECT [グループ] FROM [ユーザー情報] WHERE [ID]='tuser';"))
+        Finally
+            Exec("DELETE FROM [グループ情報] WHERE [グループ] LIKE 'TGRP%';", "DELETE FROM [ユーザー情報] WHERE [ID]='tuser';")
+        End Try
+    End Sub
+
+    <Fact>
     Public Sub BarcodeSetting_SavedLayoutIsWhatTheAcceptanceSearchParses()
         Exec("DELETE FROM [バーコード設計マスタ];")
         Using answers As New DialogAnswerer()
@@ -296,6 +318,17 @@ Public Class SettingsTests
         End Using
         Assert.Equal(5, AppGlobal.System.PlaceHomeCode)
         Assert.Equal("2", Value("SELECT [c_ad] FROM [SENCOM] WHERE [c_id]='00' AND [c_key]='07';"))
+    End Sub
+
+    <Fact>
+    Public Sub DetailSetting_AnEmptyDigitCountAsksForIt()
+        Using answers As New DialogAnswerer()
+            Dim frm As 詳細設定 = Open(New 詳細設定())
+            SetRow(frm.DgvSENCOM, "個人番号の桁数", "")
+            frm.BtnUpdate.PerformClick()
+            frm.Close()
+            Assert.Equal({"個人番号の桁数を入力してください。"}, answers.Texts)
+        End Using
     End Sub
 
     <Fact>
