@@ -441,9 +441,9 @@ Partial Public Class ホスト連携_ホスト転送
 				cmb文字コード.SelectedIndex = 2
 		End Select
 		If str選択データ.BOM有無 = "2" Then
-			cmbBOM.SelectedIndex = 1
+			cmbBOM.SelectedIndex = BomIndex.BOMなし
 		Else
-			cmbBOM.SelectedIndex = 0
+			cmbBOM.SelectedIndex = BomIndex.BOMあり
 		End If
 		'補充者データ内、区分変換と補正登録分
 		chk区分変換.Checked = (str選択データ.区分変換６_２ = "1")

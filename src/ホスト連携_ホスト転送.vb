@@ -304,8 +304,8 @@ Partial Public Class ホスト連携_ホスト転送
                 obj転送設定.文字コード = "4"
         End Select
 
-        '1:BOMなし、2:BOMあり
-        If cmbBOM.SelectedIndex = 1 Then
+        '1:BOMあり、2:BOMなし
+        If cmbBOM.SelectedIndex = BomIndex.BOMなし Then
             obj転送設定.BOM有無 = "2"
         Else
             obj転送設定.BOM有無 = "1"
@@ -678,7 +678,7 @@ Partial Public Class ホスト連携_ホスト転送
         Dim bolIsBOM As Boolean
 
         'BOMの指定
-        bolIsBOM = (cmbBOM.SelectedIndex = 0)
+        bolIsBOM = (cmbBOM.SelectedIndex = BomIndex.BOMあり)
 
         '文字コードの指定
         Select Case cmb文字コード.SelectedIndex
