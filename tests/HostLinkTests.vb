@@ -201,7 +201,7 @@ Public Class HostLinkTests
     End Sub
 
     ''' <summary>Imports the lines through ホスト連携_名簿データ取込 with the register layout (number, district, kana, kanji, birthday, 町会, movement) and gives its result text</summary>
-    Private Function RegisterImport(ByVal lines As String, ByVal ans As Answerer) As String
+    Private Function RegisterImport(ByVal lines As String) As String
         Dim file As String = Path.Combine(mDir, "host.csv")
         IO.File.WriteAllText(file, lines, Encoding.GetEncoding(932))
         Using frm As New ホスト連携_名簿データ取込()
@@ -223,7 +223,7 @@ Public Class HostLinkTests
     Public Sub RegisterImport_RegistersTheGoodRecords_AndLogsTheBadOneInstead()
         Using ans As New Answerer()
             Dim result As String = RegisterImport("9101,001,ﾀﾅｶ ｲﾁﾛｳ,田中　一郎,19700401,西町会,12,20310610" & vbCrLf &
-                                                  "X102,002,ﾔﾉ ﾕｷ,矢野　雪,19801301,,," & vbCrLf, ans)
+                                                  "X102,002,ﾔﾉ ﾕｷ,矢野　雪,19801301,,," & vbCrLf)
             Assert.Contains("データ取込を終了しました。", ans.Texts)
             Assert.Contains("新規登録件数　1", result)
         End Using
@@ -239,9 +239,9 @@ Public Class HostLinkTests
 
     <Fact>
     Public Sub RegisterImport_AShortRecordTakesNoFieldOfTheRecordBefore()
-        Using ans As New Answerer()
+        Using New Answerer()
             Dim result As String = RegisterImport("9101,001,ﾀﾅｶ ｲﾁﾛｳ,田中　一郎,19700401,西町会,12,20310610" & vbCrLf &
-                                                  "9102,001,ﾔﾉ ﾕｷ,矢野　雪,19800101" & vbCrLf, ans)
+                                                  "9102,001,ﾔﾉ ﾕｷ,矢野　雪,19800101" & vbCrLf)
             Assert.Contains("新規登録件数　2", result)
         End Using
         Assert.Equal({"9101|西町会"}, Rows("SELECT 個人番号, 項目１ FROM 選挙人台帳付帯情報 WHERE 個人番号 > 9100 AND 執行日 = ?"))
