@@ -163,9 +163,9 @@ Friend Class DatabaseOperateJet
     Friend Function GetDataAdapter(ByRef strSql As String) As System.Data.Common.DbDataAdapter
         Dim cmdCmd As OleDbCommand = CType(GetDataCommand(strSql), OleDbCommand)
         Dim daAdapter As OleDbDataAdapter = CType(GetDataAdapter(cmdCmd), OleDbDataAdapter)
-        cmdCmd.Dispose()
         cmdCmd = Nothing
-        ' The caller owns the returned adapter and must dispose it.
+        ' The command stays undisposed, because disposing an OleDbCommand clears its connection and
+        ' text. The caller owns the returned adapter and its select command and must dispose them.
         Return daAdapter
     End Function
 

@@ -931,8 +931,9 @@ Partial Public Class FormBasisAccept
         '取消日時の条件追加 すでに取り消しデータは除外
         strSql &= " AND [投票情報].[取消日時] IS NULL"
 
-        ' The row must still carry the UpdateUser read earlier. If another user saved in between,
-        ' no row matches and nothing is updated.
+        ' The row must still carry the UpdateTime and UpdateUser read earlier. If it was saved in
+        ' between, no row matches and nothing is updated.
+        strSql &= " AND [投票情報].[UpdateTime]=" & GetSqlDateTimeValue(GetDate(objOldTime))
         strSql &= " AND [投票情報].[UpdateUser]=" & GetSqlStringValue(GetString(objOldUser)) & ";"
         getSqlUpdateVoteInfoText = strSql
     End Function

@@ -51,6 +51,11 @@ Public Class システム動作区分
     ''' <remarks></remarks>
     Private Sub CmdSave_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles CmdSave.Click
 
+        If CmbChange.SelectedIndex < 0 Then
+            ShowInformationBox(Me, "変更後の動作区分を選択してください。")
+            Return
+        End If
+
         '確認メッセージ
         If ShowQuestionBox(Me, "変更してよろしいですか", False) = True Then
 
@@ -59,8 +64,7 @@ Public Class システム動作区分
                 '接続開始
                 DB.OpenConnection()
 
-                ' Matched against the exact item strings. With no item chosen, no case matches, so
-                ' the previous SystemData is saved again.
+                ' Matched against the exact item strings.
                 Select Case CmbChange.Text
 
                     Case "一般選挙・国民投票"

@@ -130,7 +130,11 @@ Public Class 上流連携_当日用合算処理
             cmd合算.Enabled = False
             cmd戻る.Enabled = False
 
-            F0(mstrMDBフォルダー)
+            Try
+                F0(mstrMDBフォルダー)
+            Catch ex As Exception
+                ShowErrorBox(AppGlobal.User, "合算処理でエラーが発生しました。", ex)
+            End Try
 
             '使用不可にしていたものを使用可にする。
             pnl執行日.Enabled = True

@@ -117,9 +117,7 @@ Partial Public Class 情報修正_投票情報修正
             '正式名と略称のセットをやり直し（管理者が大もとの名称を変えていることへの対応）
             DgvElectionList(0, 6).Value = p_strGridKoumoku(6)
             DgvElectionList(1, 6).Value = strWork
-            ' This row writes column 2 even in copy mode, so the editable cell always gets the
-            ' current master name.
-            DgvElectionList(2, 6).Value = strWork
+            If Not bCopyFlg Then DgvElectionList(2, 6).Value = strWork
 
             '------------------------------------------------------------------------------------
             '投票結果

@@ -156,8 +156,8 @@ Partial Public Class 施設一覧
                 wTable.Dispose()
                 wTable = Nothing
                 HomeCodeTextbox.Text = Nothing
-                Exit Sub
             End If
+            Exit Sub
         End Try
 
         wTable.Dispose()

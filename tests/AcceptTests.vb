@@ -450,6 +450,7 @@ Public Class AcceptTests
         InJapanese(Sub()
                        OnCorrection(72000003, 0, Sub(frm)
                            frm.Cell(10) = "PC-X"
+                           frm.Cell(6) = "本人投票"
                            If gone Then Exec("DELETE FROM [投票情報] WHERE [選挙ID]=2 AND [執行日]=" & DaySql)
                            frm.CopyTo(1)
                            Assert.Equal(If(gone, "PC-A", "PC-B"), frm.Cell(10, 1))
@@ -458,6 +459,7 @@ Public Class AcceptTests
                        Dim rows As DataRowCollection = Votes(72000003)
                        Assert.Equal({"PC-A", "PC-X"}, {CStr(rows(0)("投票処理端末")), CStr(rows(1)("投票処理端末"))})
                        Assert.Equal("1", CStr(rows(1)("投票事由")))
+                       Assert.Equal("2", CStr(rows(1)("投票方法")))
                    End Sub)
     End Sub
 

@@ -340,4 +340,18 @@ Public Class HostLinkTests
         Assert.Contains("9001 ﾔﾏﾀﾞ ﾀﾛｳ            19620821    名簿修正されています。", log)
     End Sub
 
+    <Fact>
+    Public Sub DayMerge_AFileThatIsNoMdbShowsAnErrorAndLeavesTheScreenUsable()
+        IO.File.WriteAllText(Path.Combine(mDir, "001.mdb"), "no database")
+        Using ans As New Answerer()
+            Using frm As New 上流連携_当日用合算処理()
+                Open(frm, Function() frm.cmd合算.Enabled)
+                frm.txtＭＤＢフォルダー.Text = mDir
+                frm.cmd合算.PerformClick()
+                Assert.Contains(ans.Texts, Function(t) t.Contains("エラーが発生しました"))
+                Assert.True(frm.cmd合算.Enabled AndAlso frm.cmd戻る.Enabled)
+            End Using
+        End Using
+    End Sub
+
 End Class

@@ -289,10 +289,12 @@ Public Class SettingsTests
         Try
             Using answers As New DialogAnswerer()
                 Dim frm As システム動作区分 = Open(New システム動作区分())
+                frm.CmdSave.PerformClick()
+                Assert.Equal("一般選挙・国民投票", frm.LblNow.Text)
                 frm.CmbChange.SelectedIndex = 1
                 frm.CmdSave.PerformClick()
                 frm.Close()
-                Assert.Equal({"変更してよろしいですか", "システム動作区分の変更完了しました。"}, answers.Texts)
+                Assert.Equal({"変更後の動作区分を選択してください。", "変更してよろしいですか", "システム動作区分の変更完了しました。"}, answers.Texts)
                 Dim sys As New SystemSetting()
                 sys.GetSetting(AppGlobal.DB)
                 Assert.Equal(SystemDataKind.農業委員会, sys.SystemData)
