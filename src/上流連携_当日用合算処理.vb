@@ -998,7 +998,7 @@ Public Class 上流連携_当日用合算処理
                 End If
             End If
 
-            If objオペレートMDB IsNot Nothing Then
+            If objオペレートMDB IsNot Nothing AndAlso objオペレートMDB.mConnection IsNot Nothing Then
                 objオペレートMDB.mConnection.Close()
             End If
 
